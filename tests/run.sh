@@ -1,0 +1,22 @@
+#!/usr/bin/env bash
+# Builds both programs, the library and the tests, then runs each part's tests under Xvfb.
+set -uo pipefail
+cd "$(dirname "$0")/.."
+export LANG=ja_JP.UTF-8
+runner=~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe
+passed=0 failed=0 status=0
+for part in 002 001; do
+  dir=tests/DPM60win$part.Tests
+  [ -d "$dir" ] || continue
+  dotnet build "$dir" -nologo -v q || exit 1
+  out=$(mktemp)
+  xvfb-run -a -s "-screen 0 1400x900x24" \
+    mono "$runner" "$dir/bin/Debug/net48/DPM60win$part.Tests.dll" --noresult 2>&1 | tee "$out"
+  [ "${PIPESTATUS[0]}" -eq 0 ] || status=1
+  line=$(grep -a "Test Count:" "$out" | tail -1)
+  passed=$((passed + $(sed 's/.*Passed: \([0-9]*\).*/\1/' <<<"$line")))
+  failed=$((failed + $(sed 's/.*Failed: \([0-9]*\).*/\1/' <<<"$line")))
+  rm -f "$out"
+done
+echo "$passed passed, $failed failed"
+exit $status
