@@ -4,7 +4,6 @@ Imports WLAN104LS_WinLibs
 Partial Public Class Form1
     Inherits Form
 
-    Const SETMODE_CONTROL_LAYOUT_PARAM As Integer = 44
 
     Dim cpu As New RX113_CPU
     ''' <summary>

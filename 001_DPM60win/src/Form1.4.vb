@@ -397,6 +397,25 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' CH通信設定: 各CHで個別設定 (index 1) greys out the common UC, scramble and power choices.
+    ''' </summary>
+    Private Sub cmb_Changed(sender As Object, e As EventArgs)
+        If cmbSettings(0).SelectedIndex = 1 Then
+            cmbSettings(1).Enabled = False
+            cmbSettings(2).Enabled = False
+            cmbSettings(3).Enabled = False
+            cmbSettings(4).Enabled = False
+            lblSeparate.Text = "「各CHで個別設定」の場合、UC/秘話/出力等は上の表の内部の値が適用される"
+        Else
+            cmbSettings(1).Enabled = True
+            cmbSettings(2).Enabled = True
+            cmbSettings(3).Enabled = True
+            cmbSettings(4).Enabled = True
+            lblSeparate.Text = "「全CHで共通設定」の場合、UC/秘話/出力等はここに並んでる選択肢の値が適用される"
+        End If
+    End Sub
+
     Private Sub dgv_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgv.CellPainting
     End Sub
 

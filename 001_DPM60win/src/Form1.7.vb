@@ -1,8 +1,6 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Const SETMODE_CONTROL_LAYOUT_PARAM = 44
-
     Private Sub ExpandHideSetmode()
         Dim strData As String
         Dim position As Integer
@@ -54,6 +52,176 @@ Partial Public Class Form1
         End If
         ' The index is the stored byte minus the minimum, so 05 with minimum 01 selects index 4.
         cmbSettings(item).SelectedIndex = setting - minval
+    End Sub
+
+    ''' <summary>
+    ''' The reverse of MakeSettings: shows strSysAll and strSys22 in the settings combo boxes.
+    ''' </summary>
+    Private Sub ExpandSettings()
+        Dim setting As Integer
+
+        If (rdoModelS70.Checked OrElse rdoModelBU70D.Checked OrElse rdoModelS71.Checked) Then
+            strMinAll = strMinAllS70
+            ExpandSettingsSub(63, 189)
+        ElseIf rdoModelM60.Checked OrElse rdoModelBU60D.Checked Then
+            strMinAll = strMinAllM60
+            ' Codes 4 and up stand for index 2 and up.
+            setting = "&H" & Mid(strSysAll, 379, 2)
+            If setting >= 4 Then
+                setting = setting - 2
+            End If
+            cmbSettings(63).SelectedIndex = setting
+        End If
+
+        ' Flag byte 149: "04" is index 0, "02" takes the index from byte 49, "03" is 200 plus byte
+        ' 147.
+        setting = "&H" & Mid(strSysAll, 299, 2)
+        If setting = &H4 Then
+            cmbSettings(7).SelectedIndex = 0
+        ElseIf setting = &H2 Then
+            setting = "&H" & Mid(strSysAll, 99, 2)
+            cmbSettings(7).SelectedIndex = setting
+        ElseIf setting = &H3 Then
+            setting = "&H" & Mid(strSysAll, 295, 2)
+            cmbSettings(7).SelectedIndex = 200 + setting
+        End If
+        setting = "&H" & Mid(strSysAll, 317, 2)
+        If setting = &H4 Then
+            cmbSettings(14).SelectedIndex = 0
+        ElseIf setting = &H2 Then
+            setting = "&H" & Mid(strSysAll, 167, 2)
+            cmbSettings(14).SelectedIndex = setting
+        ElseIf setting = &H3 Then
+            setting = "&H" & Mid(strSysAll, 169, 2)
+            cmbSettings(14).SelectedIndex = 200 + setting
+        End If
+        ' Flag byte 76, and "01" is the last entry, 211.
+        setting = "&H" & Mid(strSysAll, 153, 2)
+        If setting = &H4 Then
+            cmbSettings(13).SelectedIndex = 0
+        ElseIf setting = &H2 Then
+            setting = "&H" & Mid(strSysAll, 149, 2)
+            cmbSettings(13).SelectedIndex = setting
+        ElseIf setting = &H3 Then
+            setting = "&H" & Mid(strSysAll, 151, 2)
+            cmbSettings(13).SelectedIndex = 200 + setting
+        ElseIf setting = &H1 Then
+            cmbSettings(13).SelectedIndex = 211
+        End If
+        ' Words 2 and 3 of strSys22, low byte first.
+        setting = "&H" & Mid(strSys22, 11, 2) & Mid(strSys22, 9, 2)
+        If setting > 511 Then
+            setting = 0
+        End If
+        cmbSettings(1).SelectedIndex = setting
+        setting = "&H" & Mid(strSys22, 15, 2) & Mid(strSys22, 13, 2)
+        If setting > 32767 Then
+            setting = 0
+        End If
+        cmbSettings(2).SelectedIndex = setting
+
+        ExpandSettingsSub(3, 62)
+        ExpandSettingsSub(5, 143)
+        ExpandSettingsSub(6, 148)
+        ExpandSettingsSub(8, 48)
+        ExpandSettingsSub(9, 146)
+        ExpandSettingsSub(10, 152)
+        ExpandSettingsSub(11, 153)
+        ExpandSettingsSub(12, 154)
+        ExpandSettingsSub(15, 38)
+        ExpandSettingsSub(16, 177)
+        ExpandSettingsSub(17, 178)
+        ExpandSettingsSub(18, 78)
+        ExpandSettingsSub(19, 79)
+        ExpandSettingsSub(4, 14)
+        ExpandSettingsSub(20, 130)
+        ExpandSettingsSub(21, 171)
+        ExpandSettingsSub(22, 172)
+        ExpandSettingsSub(23, 20)
+        ExpandSettingsSub(24, 47)
+        ExpandSettingsSub(25, 10)
+        ExpandSettingsSub(26, 106)
+        ExpandSettingsSub(27, 80)
+        ExpandSettingsSub(28, 22)
+        ExpandSettingsSub(29, 159)
+        ExpandSettingsSub(30, 161)
+        ExpandSettingsSub(31, 140)
+        ExpandSettingsSub(32, 50)
+        ExpandSettingsSub(33, 70)
+        ExpandSettingsSub(34, 71)
+        ExpandSettingsSub(35, 81)
+        ExpandSettingsSub(36, 142)
+        ExpandSettingsSub(37, 156)
+        ExpandSettingsSub(38, 8)
+        ExpandSettingsSub(39, 59)
+        ExpandSettingsSub(40, 51)
+        ExpandSettingsSub(41, 41)
+        ExpandSettingsSub(42, 18)
+        ExpandSettingsSub(43, 63)
+        ExpandSettingsSub(SETMODE_CONTROL_LAYOUT_PARAM, 186)
+        ExpandSettingsSub(46, 19)
+        ExpandSettingsSub(49, 3)
+        ExpandSettingsSub(51, 17)
+        ExpandSettingsSub(52, 53)
+        ExpandSettingsSub(53, 187)
+        ExpandSettingsSub(54, 100)
+        ExpandSettingsSub(55, 5)
+        ExpandSettingsSub(56, 23)
+        ExpandSettingsSub(57, 30)
+        ExpandSettingsSub(58, 7)
+        ExpandSettingsSub(59, 6)
+        ExpandSettingsSub(60, 40)
+        ExpandSettingsSub(0, 25)
+        ExpandSettingsSub(62, 191)
+        ExpandSettingsSub(64, 190)
+        ExpandSettingsSub(65, 157)
+        ExpandSettingsSub(66, 91)
+        ExpandSettingsSub(67, 66)
+        ExpandSettingsSub(68, 67)
+        ExpandSettingsSub(69, 69)
+        ExpandSettingsSub(70, 68)
+        ExpandSettingsSub(77, 34)
+        ExpandSettingsSub(78, 35)
+        ExpandSettingsSub(79, 36)
+        ExpandSettingsSub(80, 37)
+        ExpandSettingsSub(81, 42)
+        ExpandSettingsSub(83, 94)
+        ExpandSettingsSub(84, 203)
+        ExpandSettingsSub(85, 204)
+        ExpandSettingsSub(86, 205)
+        ExpandSettingsSub(87, 206)
+        ExpandSettingsSub(88, 207)
+        ExpandSettingsSub(89, 208)
+        ExpandSettingsSub(90, 209)
+        ExpandSettingsSub(91, 26)
+        ExpandSettingsSub(92, 24)
+        ExpandSettingsSub(93, 32)
+        ExpandSettingsSub(94, 199)
+        ExpandSettingsSub(95, 195)
+        ExpandSettingsSub(96, 200)
+        ExpandSettingsSub(97, 196)
+        ExpandSettingsSub(98, 27)
+        ExpandSettingsSub(99, 29)
+        ExpandSettingsSub(100, 28)
+        ' Byte 33 = "01" means the last entry, whatever byte 9 holds.
+        ExpandSettingsSub(101, 9)
+        If Mid(strSysAll, 67, 2) = "01" Then
+            cmbSettings(101).SelectedIndex = cmbSettings(101).Items.Count - 1
+        End If
+        ExpandSettingsSub(102, 13)
+        ExpandSettingsSub(47, 58)
+        ExpandSettingsSub(48, 184)
+        ExpandSettingsSub(50, 139)
+        ExpandSettingsSub(61, 150)
+        ExpandSettingsSub(82, 144)
+        ExpandSettingsSub(105, 179)
+        ExpandSettingsSub(71, 210)
+        ExpandSettingsSub(72, 211)
+        ExpandSettingsSub(73, 212)
+        ExpandSettingsSub(74, 213)
+        ExpandSettingsSub(75, 214)
+        ExpandSettingsSub(76, 31)
+        ExpandSettingsSub(45, 216)
     End Sub
 
     Private Function MakeSettings() As String
@@ -122,8 +290,8 @@ Partial Public Class Form1
             End While
             Mid(strSysAll, 169, 2) = strResult
         End If
-        ' Here the flag is byte 76. Indexes 201-210 keep flag "02" but go to byte 75 as the index
-        ' minus 200. Above 210, only flag "01" is written.
+        ' Here the flag is byte 76. Indexes 201-210 write flag "03" with the index minus 200 in
+        ' byte 75. Above 210, only flag "01" is written.
         If cmbSettings(13).SelectedIndex = 0 Then
             Mid(strSysAll, 153, 2) = "04"
         ElseIf cmbSettings(13).SelectedIndex <= 200 Then
@@ -135,7 +303,7 @@ Partial Public Class Form1
             Mid(strSysAll, 149, 2) = strResult
         Else
             If cmbSettings(13).SelectedIndex <= 210 Then
-                Mid(strSysAll, 153, 2) = "02"
+                Mid(strSysAll, 153, 2) = "03"
                 strResult = Hex(cmbSettings(13).SelectedIndex - 200)
                 While Len(strResult) < 2
                     strResult = "0" + strResult
@@ -288,6 +456,22 @@ Partial Public Class Form1
         Next
         Return strHideSetmode
     End Function
+
+    Private Sub ExpandDisReset()
+        If strDisReset = "01" Then
+            cmbSettings(103).SelectedIndex = 1
+        Else
+            cmbSettings(103).SelectedIndex = 0
+        End If
+    End Sub
+
+    Private Sub ExpandDisEntSet()
+        If strDisEntSet = "01" Then
+            cmbSettings(104).SelectedIndex = 1
+        Else
+            cmbSettings(104).SelectedIndex = 0
+        End If
+    End Sub
 
     Private Function MakeSettingsDisReset() As String
         ' The first entry stores "00" and any other entry "01". With none of the five models

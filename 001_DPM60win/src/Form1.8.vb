@@ -64,7 +64,7 @@ Partial Public Class Form1
         '限制扩展
         For i = 0 To strScrEx.Length - 1
             If (dgv.Item(5, ch - 1).Value = strScrEx(i)) Then
-                aX = Hex(i) + 1
+                aX = Hex(i + 1)
                 Do While (Len(aX) < 4)
                     aX = "0" & aX
                 Loop
