@@ -27,6 +27,7 @@ Public Class FileJobs
         f = NewForm()
         Dim cmb() As ComboBox = Field(Of ComboBox())(f, "cmbSettings")
         f.dgv(0, 0).Value = "ABC"
+        f.dgv(5, 1).Value = "11"
         f.dgv2(0, 9).Value = "ｸﾞﾙｰﾌﾟ"
         cmb(16).SelectedIndex = 5
         cmb(13).SelectedIndex = 203
@@ -36,6 +37,7 @@ Public Class FileJobs
         Assert.That(Answer(Sub() f.SaveToolStripMenuItem.PerformClick(), path), [Is].Empty)
 
         f.dgv(0, 0).Value = ""
+        f.dgv(5, 1).Value = "01"
         f.dgv2(0, 9).Value = ""
         For Each i As Integer In {16, 13, 7, 101, 104}
             cmb(i).SelectedIndex = 0
@@ -43,6 +45,7 @@ Public Class FileJobs
         Assert.That(Answer(Sub() f.OpenToolStripMenuItem.PerformClick(), path), [Is].Empty)
 
         Assert.That(f.dgv(0, 0).Value, [Is].EqualTo("ABC"))
+        Assert.That(f.dgv(5, 1).Value, [Is].EqualTo("11"))
         Assert.That(f.dgv2(0, 9).Value, [Is].EqualTo("ｸﾞﾙｰﾌﾟ"))
         Assert.That({cmb(16).SelectedIndex, cmb(13).SelectedIndex, cmb(7).SelectedIndex, cmb(104).SelectedIndex}, [Is].EqualTo({5, 203, 150, 1}))
         Assert.That(cmb(101).SelectedItem, [Is].EqualTo("デュアル"))
