@@ -12,9 +12,14 @@ for part in 002 001; do
   [ -d "$dir" ] || continue
   dotnet build "$dir" -nologo -v q || exit 1
   out=$(mktemp)
-  stubs/radio.sh -s 1234 -v 0105 -p 0011223344AA:PhoneA -p 0011223344BB:HeadsetB -- \
-    mono "$runner" "$dir/bin/Debug/net48/DPM60win$part.Tests.dll" --noresult 2>&1 | tee "$out"
-  [ "${PIPESTATUS[0]}" -eq 0 ] || status=1
+  for try in 1 2; do
+    stubs/radio.sh -s 1234 -v 0105 -p 0011223344AA:PhoneA -p 0011223344BB:HeadsetB -- \
+      mono "$runner" "$dir/bin/Debug/net48/DPM60win$part.Tests.dll" --noresult 2>&1 | tee "$out"
+    rc=${PIPESTATUS[0]}
+    # Now and then Mono cannot open the X display at all; such a run is tried once more.
+    grep -aq "Could not open display" "$out" || break
+  done
+  [ "$rc" -eq 0 ] || status=1
   line=$(grep -a "Test Count:" "$out" | tail -1)
   passed=$((passed + $(sed 's/.*Passed: \([0-9]*\).*/\1/' <<<"$line")))
   failed=$((failed + $(sed 's/.*Failed: \([0-9]*\).*/\1/' <<<"$line")))

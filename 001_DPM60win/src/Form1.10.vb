@@ -319,6 +319,56 @@ DONE:
         SetControl(True)
     End Sub
 
+    Private Sub btReadPIN_Click(sender As Object, e As EventArgs) Handles btReadPIN.Click
+        sio.BAUD_RATE = BR_NML
+        strRx = sio.SioSendData("AL" & "~" & "PINM", 1000)
+        ' Only a 5-digit reply is shown.
+        If Not String.IsNullOrEmpty(strRx) AndAlso strRx.Length = 5 Then
+            MsgBox(strRx)
+        End If
+    End Sub
+
+    Private Sub btChkAll_Click(sender As Object, e As EventArgs) Handles btChkAll.Click
+        Dim i As Integer
+        If rdoModelBU70D.Checked = True OrElse rdoModelBU60D.Checked = True Then
+            ' The first box decides: ticked clears them all, otherwise all are ticked.
+            Dim tick As Boolean = Not chkSettings(0).Checked
+            For i = 0 To arSettingsLabel.Length - 1
+                chkSettings(i).Checked = tick
+            Next
+        End If
+    End Sub
+
+    Private Sub btCSMclear_Click(sender As Object, e As EventArgs) Handles btCSMclear.Click
+        txtCSM.Text = ""
+    End Sub
+
+    Private Sub btSERclear_Click(sender As Object, e As EventArgs) Handles btSERclear.Click
+        txtSER.Text = ""
+    End Sub
+
+    Private Sub btnOpenMOT_Click(sender As Object, e As EventArgs) Handles btnOpenMOT.Click
+        Dim path As String = SelectOpenFile("mot(*.mot)|*.mot|すべてのファイル(*.*)|*.*")
+        If path <> "" Then
+            If cpu.OpenBinFile(path) = True Then
+                btnFlash.Enabled = True
+                txtMOT.Text = path
+            Else
+                btnFlash.Enabled = False
+                txtMOT.Text = ""
+            End If
+        End If
+    End Sub
+
+    Private Sub chkMasterPIN_CheckedChanged(sender As Object, e As EventArgs) Handles chkMasterPIN.CheckedChanged
+        cmbMasterPIN.Visible = chkMasterPIN.Checked AndAlso chkMasterPIN.Visible
+        cmbMasterPINlimit.Visible = cmbMasterPIN.Visible
+    End Sub
+
+    Private Sub chkSetmodePIN_CheckedChanged(sender As Object, e As EventArgs) Handles chkSetmodePIN.CheckedChanged
+        cmbSetmodePIN.Visible = chkSetmodePIN.Checked AndAlso chkSetmodePIN.Visible
+    End Sub
+
     Private Sub dgv_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv.CellContentClick
 
     End Sub

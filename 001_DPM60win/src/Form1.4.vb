@@ -533,6 +533,169 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub rdoModelS70_CheckedChanged(sender As Object, e As EventArgs) Handles rdoModelS70.CheckedChanged
+        ' Until the first layout is done this runs on unchecking too, as Form1_Load does.
+        If rdoModelS70.Checked = True OrElse blModelChangedOnceDone = False Then ModelChanged()
+    End Sub
+
+    Private Sub rdoModelS71_CheckedChanged(sender As Object, e As EventArgs) Handles rdoModelS71.CheckedChanged
+        If rdoModelS71.Checked = True Then ModelChanged()
+    End Sub
+
+    Private Sub rdoModelM60_CheckedChanged(sender As Object, e As EventArgs) Handles rdoModelM60.CheckedChanged
+        If rdoModelM60.Checked = True Then ModelChanged()
+    End Sub
+
+    Private Sub rdoModelBU70D_CheckedChanged(sender As Object, e As EventArgs) Handles rdoModelBU70D.CheckedChanged
+        ' Until the first layout is done this runs on unchecking too, as Form1_Load does.
+        If rdoModelBU70D.Checked = True OrElse blModelChangedOnceDone = False Then ModelChanged()
+    End Sub
+
+    Private Sub rdoModelBU60D_CheckedChanged(sender As Object, e As EventArgs) Handles rdoModelBU60D.CheckedChanged
+        If rdoModelBU60D.Checked = True Then ModelChanged()
+    End Sub
+
+    ''' <summary>
+    ''' Lays the form out for the checked model. The settings are carried over through
+    ''' MakeSettings and shown again through ExpandSettings once the model's lists are rebuilt.
+    ''' </summary>
+    Private Sub ModelChanged()
+        Dim i As Integer
+        Dim shown, withChk As Boolean
+
+        If blSkipChangedModel = True Then Exit Sub
+        blModelChangedOnceDone = True
+
+        For i = 5 To arSettingsLabel.Length - 1
+            cmbSettings(i).Visible = True
+        Next
+        txtDistributor.Visible = False
+
+        If rdoModelBU70D.Checked = True OrElse rdoModelBU60D.Checked = True Then
+            dgv.Width = 789
+            chAssign.Visible = True
+            dgv.Left = 15
+            dgv2.Left = 820
+            txtDistributor2.Visible = Regex.IsMatch(txtDistributor.Text, "^\*")
+            btChkAll.Visible = True
+        Else
+            dgv.Width = 689
+            chAssign.Visible = False
+            dgv.Left = 32
+            dgv2.Left = 800
+            txtDistributor2.Visible = False
+            btChkAll.Visible = False
+        End If
+
+        '富山のみ EXスキャン
+        If Not Regex.IsMatch(txtDistributor.Text, "^\*(サンプル)?富山") Then
+            scrEx.Visible = False
+            dgv.Width -= 60
+        End If
+
+        '設定を引き継ぐ
+        MakeSettings()
+        MakeSettingsDisReset()
+        MakeSettingsDisEntSet()
+
+        RefreshControls()
+
+        If rdoModelS70.Checked = True OrElse rdoModelBU70D.Checked = True OrElse rdoModelS71.Checked = True Then
+            lblSettings(15).Text = "▼／▲キー動作"
+            lblSettings(20).Text = "内部マイク感度"
+            lblSettings(37).Text = "受信ゲイン"
+            lblSettings(63).Text = "短縮キー動作"
+            lblSettings(91).Text = "警報音量(内部)"
+        Else
+            lblSettings(15).Text = "ダイヤル動作"
+            lblSettings(20).Text = "マイク感度"
+            lblSettings(37).Text = "アッテネーター"
+            lblSettings(63).Text = "短縮動作"
+            lblSettings(91).Text = "警報音量"
+        End If
+        For Each i In New Integer() {15, 20, 37, 63, 91}
+            chkSettings(i).Text = lblSettings(i).Text
+        Next
+
+        'S70/S71/BU70Dのみ
+        shown = rdoModelS70.Checked OrElse rdoModelS71.Checked OrElse rdoModelBU70D.Checked
+        withChk = rdoModelBU70D.Checked
+        For Each i In New Integer() {14, 21, 24, 25, 27, 41, SETMODE_CONTROL_LAYOUT_PARAM, 58, 64, 66, 92, 45, 71, 72, 73, 74, 75}
+            ShowSetting(i, shown, withChk)
+        Next
+        'BU以外
+        ShowSetting(60, rdoModelS70.Checked OrElse rdoModelM60.Checked OrElse rdoModelS71.Checked, False)
+        'BUのみ
+        shown = rdoModelBU70D.Checked OrElse rdoModelBU60D.Checked
+        ShowSetting(31, shown, shown)
+        'M60/BU60Dのみ
+        shown = rdoModelM60.Checked OrElse rdoModelBU60D.Checked
+        withChk = rdoModelBU60D.Checked
+        For Each i In New Integer() {47, 48, 50, 61, 82}
+            ShowSetting(i, shown, withChk)
+        Next
+        'S71のみ
+        ShowSetting(26, rdoModelS71.Checked, False)
+        ShowSetting(76, rdoModelS71.Checked, False)
+
+        'モデル別の選択肢
+        InitSetmodeCombobox()
+        If rdoModelM60.Checked = True OrElse rdoModelBU60D.Checked = True Then
+            'M60/BU60D - AGCスレッショルド / 受信ゲイン / 警報音量 / タイマー / 短縮キー / 検出方向
+            SetItems(55, "オフ", "ボリューム連動", "レベル1", "レベル2", "レベル3", "レベル4", "レベル5",
+                     "レベル6", "レベル7", "レベル8", "レベル9", "レベル10")
+            SetItems(37, "オフ", "オン")
+            For Each i In New Integer() {91, 92}
+                SetItems(i, "ビープ音量と同じ", "ボリューム連動", "レベル1", "レベル2", "レベル3", "レベル4", "レベル5",
+                         "レベル6", "レベル7", "レベル8", "レベル9", "レベル10", "最大")
+            Next
+            SetItems(59, "オフ", "30分", "1時間", "2時間", "3時間", "4時間", "5時間", "6時間", "7時間",
+                     "8時間", "9時間", "10時間", "11時間", "12時間")
+            ' The codes of サブPTT and 直通個別PTT are skipped on these models (see MakeSettings).
+            SetItems(63, "オフ", "モニター", "スキャン", "送信出力切替", "緊急", "プライベートCH",
+                     "音量　固定・連動", "最終録音再生")
+            SetItems(94, "上下", "左右", "左右＋上下", "前後", "前後＋上下", "左右＋前後", "全方向")
+            ' エンドピピ is for the 70 models only.
+            cmbSettings(57).Items.Remove("エンドピピ")
+        End If
+
+        ExpandSettings()
+        ExpandDisReset()
+        ExpandDisEntSet()
+        MakeSettings()
+        MakeSettingsDisReset()
+        MakeSettingsDisEntSet()
+
+        ' The bytes that differ by model come from the model's defaults.
+        For Each i In New Integer() {11, 313, 49, 53, 13, 379, 399, 135, 139, 137, 39}
+            If rdoModelM60.Checked = True OrElse rdoModelBU60D.Checked = True Then
+                Mid(strSysAll, i, 2) = Mid(strSysAllM60, i, 2)
+            Else
+                Mid(strSysAll, i, 2) = Mid(strSysAllS70, i, 2)
+            End If
+        Next
+        Mid(strSysAll, 19, 2) = Mid(strSysAllS70, 19, 2)
+
+        ExpandSettings()
+        ExpandDisReset()
+        ExpandDisEntSet()
+    End Sub
+
+    ''' <summary>
+    ''' Shows setting i for the model or hides it; a shown setting has its check box on the BU
+    ''' models (showChk) and its label on the others.
+    ''' </summary>
+    Private Sub ShowSetting(ByVal i As Integer, ByVal show As Boolean, ByVal showChk As Boolean)
+        cmbSettings(i).Visible = show
+        chkSettings(i).Visible = show AndAlso showChk
+        lblSettings(i).Visible = show AndAlso Not showChk
+    End Sub
+
+    Private Sub SetItems(ByVal i As Integer, ByVal ParamArray items() As String)
+        cmbSettings(i).Items.Clear()
+        cmbSettings(i).Items.AddRange(items)
+    End Sub
+
     Private Sub RefreshControls()
         Dim i, j As Integer
         Dim cl As Color

@@ -220,7 +220,10 @@ Partial Public Class Form1
         ExpandSettingsSub(73, 212)
         ExpandSettingsSub(74, 213)
         ExpandSettingsSub(75, 214)
-        ExpandSettingsSub(76, 31)
+        ' Byte 31 is this setting on the S71 only; the M60 keeps another value there.
+        If rdoModelS71.Checked Then
+            ExpandSettingsSub(76, 31)
+        End If
         ExpandSettingsSub(45, 216)
     End Sub
 
@@ -419,7 +422,10 @@ Partial Public Class Form1
         MakeSettingsSub(73, 212)
         MakeSettingsSub(74, 213)
         MakeSettingsSub(75, 214)
-        MakeSettingsSub(76, 31)
+        ' Byte 31 is this setting on the S71 only; the M60 keeps another value there.
+        If rdoModelS71.Checked Then
+            MakeSettingsSub(76, 31)
+        End If
         MakeSettingsSub(45, 216)
         ' Splits the 256-byte image into four 64-byte blocks of 128 hex characters each. strSysAll
         ' must hold at least 512 characters, because the Mid statement never lengthens a string.

@@ -48,6 +48,7 @@ Partial Public Class Form1
     ''' inside Form1's partial files. A Boolean starts as False.
     ''' </summary>
     Dim blSkipChangedModel As Boolean
+    Dim blModelChangedOnceDone As Boolean
 
     ' 新規データ作成時 [[[MODEL]]]
     Dim strSys As String

@@ -2,13 +2,6 @@
 <TestFixture>
 Public Class LibraryJobs
 
-    Private Shared Function Record(ByVal type As String, ByVal body As String) As String
-        Dim bytes() As Byte = Enumerable.Range(0, body.Length \ 2).Select(Function(i) Convert.ToByte(body.Substring(i * 2, 2), 16)).ToArray()
-        Dim count As Integer = bytes.Length + 1
-        Dim sum As Integer = count + bytes.Sum(Function(b) CInt(b))
-        Return "S" & type & count.ToString("X2") & body & ((Not sum) And &HFF).ToString("X2")
-    End Function
-
     <Test>
     Public Sub MotFileBytesLandAtTheirAddresses()
         Dim path As String = IO.Path.GetTempFileName()
