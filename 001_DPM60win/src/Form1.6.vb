@@ -509,4 +509,119 @@ EXIT_NO_MSG:
         SetControl(True)
     End Sub
 
+    ''' <summary>
+    ''' Writes the form to the selected model, the mirror of btRead_Click: the same login and
+    ''' distributor check, then every block that the read reads back. The first reply that is not
+    ''' OK ends it with ERROR; the exit labels unlock the controls.
+    ''' </summary>
+    Private Sub btWrite_Click(sender As System.Object, e As System.EventArgs) Handles btWrite.Click, WriteALLDataToolStripMenuItem.Click
+        Dim retStr As String
+        Dim retID As String
+        Dim i As Integer
+        Dim cmds As New List(Of String)
+        Dim isBU As Boolean = (rdoModelBU70D.Checked = True Or rdoModelBU60D.Checked = True)
+
+        SetControl(False)
+
+        sio.BAUD_RATE = 115200
+
+        'モデル名,Login
+        If (rdoModelS70.Checked = True) Then
+            retStr = sio.SioSendData("AL~DJ-DPS70", 100)
+        ElseIf (rdoModelBU70D.Checked = True) Then
+            retStr = sio.SioSendData("AL~DJ-BU70D", 100)
+        ElseIf (rdoModelM60.Checked = True) Then
+            retStr = sio.SioSendData("AL~DR-DPM60", 100)
+        ElseIf (rdoModelBU60D.Checked = True) Then
+            retStr = sio.SioSendData("AL~DR-BU60D", 100)
+        ElseIf (rdoModelS71.Checked = True) Then
+            retStr = sio.SioSendData("AL~DJ-DPS71", 100)
+        Else
+            GoTo EXIT_WITH_ERROR
+        End If
+
+        If String.IsNullOrEmpty(retStr) Then GoTo EXIT_WITH_ERROR
+        If (retStr = "Locked") Then
+            MsgBox("無線機のロックを解除してください")
+            GoTo EXIT_NO_MSG
+        End If
+        If (retStr <> "OK") Then GoTo EXIT_WITH_ERROR
+
+        'ディストリビュータチェック
+        If isBU Then
+            retStr = sio.SioSendData("AL~F0450R", 1000)
+            If String.IsNullOrEmpty(retStr) OrElse (retStr.Length <> 128) Then GoTo EXIT_WITH_ERROR
+            retID = ExpandHex2characters(Mid(retStr, 1, 32))
+            If Not Regex.IsMatch(txtDistributor.Text, "^\*") Then
+                '書き込み済みの場合
+                If (Regex.IsMatch(retID, "^\*") = False) And (retID <> "") And (retID <> txtDistributor.Text) Then
+                    MsgBox("別のライターで書き込まれた無線機にはアクセスできません")
+                    GoTo EXIT_NO_MSG
+                End If
+            End If
+            cmds.Add("AL~F0450W" & MakeCharacters2hex(txtDistributor.Text))
+        End If
+
+        '------------------------------システム/リストテーブル----------------------------------------
+        cmds.Add("AL~F0000W" & MakeSettings())
+        cmds.Add("AL~F0180W" & strSys22)
+        cmds.Add("AL~F0204W" & MakeSettingsDisEntSet())
+        cmds.Add("AL~F0205W" & MakeSettingsDisReset())
+        If isBU Then
+            cmds.Add("AL~F0100W" & MakeHideSetmode())
+        End If
+        'オープンメッセージ
+        retStr = ""
+        For i = 0 To 3
+            retStr = retStr & MakeCharacters2hex(txtOpen(i).Text)
+        Next
+        cmds.Add("AL~F0400W" & retStr)
+        'SMS
+        cmds.Add("AL~F0900W" & MakeSMS(0) & MakeSMS(1) & MakeSMS(2) & MakeSMS(3))
+        '------------------------------チャンネルテーブル----------------------------------------
+        For i = 1 To If(isBU, 65, 35)
+            cmds.Add("AL~F" & MakeChAdr(&H2000, i) & "W" & MakeCh(i))
+        Next
+        '------------------------------IDコードテーブル----------------------------------------
+        For i = 1 To 210
+            cmds.Add("AL~F" & MakeIDadr(&H1000, i) & "W" & MakeCharacters2hex(dgv2.Item(0, i - 1).Value))
+        Next
+
+        'MasterPIN / SetmodePIN: an unticked box clears the radio's
+        If chkMasterPIN.Checked Then
+            cmds.Add("AL~PINMW" & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex)
+        Else
+            cmds.Add("AL~PINMW")
+        End If
+        If chkSetmodePIN.Checked Then
+            cmds.Add("AL~PINSW" & Format(cmbSetmodePIN.SelectedIndex, "0000") & "0")
+        Else
+            cmds.Add("AL~PINSW")
+        End If
+        'ScrSp
+        If chkScrSp.Visible = True Then
+            If chkScrSp.Checked Then
+                cmds.Add("AL~SCREXW" & Format(cmbScrSpType.SelectedIndex + 16, "00") & Format(cmbScrSpGrp.SelectedIndex + 1, "000") & Format(cmbScrSpCode.SelectedIndex + 1, "00") & Format(cmbScrSpVisible.SelectedIndex, "00") & Mid(MakeCharacters2hex(txtScrSpName.Text), 1, 16))
+            Else
+                cmds.Add("AL~SCREXW")
+            End If
+        End If
+
+        pbar.Value = 0
+        pbar.Maximum = cmds.Count
+        pbar.Visible = True
+        For Each retStr In cmds
+            If sio.SioSendData(retStr, 1000) <> "OK" Then GoTo EXIT_WITH_ERROR
+            pbar.Value = pbar.Value + 1
+        Next
+        GoTo EXIT_NO_MSG
+
+EXIT_WITH_ERROR:
+        MsgBox("ERROR")
+EXIT_NO_MSG:
+        sio.SioClose()
+        pbar.Visible = False
+        SetControl(True)
+    End Sub
+
 End Class

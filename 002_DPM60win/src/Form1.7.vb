@@ -519,4 +519,132 @@ BlockExit:
         SetControl(True)
     End Sub
 
+    ''' <summary>
+    ''' Writes the form to the selected model, the mirror of btRead_Click: the same login and
+    ''' distributor check, then every block that the read reads back. The first reply that is not
+    ''' OK stops it with the ERROR box; every exit reaches BlockExit.
+    ''' </summary>
+    Private Sub btWrite_Click(sender As Object, e As System.EventArgs) Handles btWrite.Click, WriteALLDataToolStripMenuItem.Click
+        Dim i As Integer
+        Dim stmp As String
+        Dim cmds As New List(Of String)
+        Dim isBU As Boolean = rdoModelBU70D.Checked OrElse rdoModelBU60D.Checked _
+        OrElse rdoModelBU71D.Checked OrElse rdoModelBU61D.Checked
+
+        SetControl(False)
+
+        sio.BAUD_RATE = 115200
+
+        If (rdoModelS70.Checked = True) Then
+            stmp = sio.SioSendData("AL~DJ-DPS70", 100)
+        ElseIf (rdoModelBU70D.Checked = True) Then
+            stmp = sio.SioSendData("AL~DJ-BU70D", 100)
+        ElseIf (rdoModelBU71D.Checked = True) Then
+            stmp = sio.SioSendData("AL~DJ-BU71D", 100)
+        ElseIf (rdoModelM60.Checked = True) Then
+            stmp = sio.SioSendData("AL~DR-DPM60", 100)
+        ElseIf (rdoModelM61.Checked = True) Then
+            stmp = sio.SioSendData("AL~DR-DPM61", 100)
+        ElseIf (rdoModelBU60D.Checked = True) Then
+            stmp = sio.SioSendData("AL~DR-BU60D", 100)
+        ElseIf (rdoModelBU61D.Checked = True) Then
+            stmp = sio.SioSendData("AL~DR-BU61D", 100)
+        ElseIf (rdoModelS71.Checked = True) Then
+            stmp = sio.SioSendData("AL~DJ-DPS71", 100)
+        Else
+            GoTo ErrorAction
+        End If
+
+        If String.IsNullOrEmpty(stmp) = True Then
+            GoTo ErrorAction
+        ElseIf stmp = "Locked" Then
+            MsgBox("無線機のロックを解除してください")
+            GoTo BlockExit
+        ElseIf stmp <> "OK" Then
+            GoTo ErrorAction
+        End If
+
+        If isBU Then
+            stmp = sio.SioSendData("AL~F0450R", 1000)
+            If (String.IsNullOrEmpty(stmp) = False) AndAlso (stmp.Length = &H80) Then
+            Else
+                GoTo ErrorAction
+            End If
+
+            Dim s As String = ExpandHex2characters(Mid(stmp, 1, &H20))
+            If Regex.IsMatch(txtDistributor.Text, "^\*") = False Then
+                If (Regex.IsMatch(s, "^\*") = False) AndAlso (s <> "") Then
+                    '初めて書き込みした無線機ならば
+                Else
+                    If (MakeCharacters2hex(txtDistributor.Text) <> Mid(stmp, 1, &H20)) Then
+                        MsgBox("別のライターで書き込まれた無線機にはアクセスできません")
+                        GoTo BlockExit
+                    End If
+                End If
+            End If
+            cmds.Add("AL~F0450W" & MakeCharacters2hex(txtDistributor.Text))
+        End If
+
+        cmds.Add("AL~F0000W" & MakeSettings())
+        cmds.Add("AL~F0180W" & strSys22)
+        cmds.Add("AL~F0204W" & MakeSettingsDisEntSet())
+        cmds.Add("AL~F0205W" & MakeSettingsDisReset())
+        If isBU Then
+            cmds.Add("AL~F0100W" & MakeHideSetmode())
+        End If
+        stmp = ""
+        For i = 0 To 3
+            stmp &= MakeCharacters2hex(txtOpen(i).Text)
+        Next
+        cmds.Add("AL~F0400W" & stmp)
+        cmds.Add("AL~F0900W" & MakeSMS(0) & MakeSMS(1) & MakeSMS(2) & MakeSMS(3))
+        For i = 1 To If(isBU, 65, 35)
+            cmds.Add("AL~F" & MakeChAdr(&H2000, i) & "W" & MakeCh(i))
+        Next
+        For i = 1 To 210
+            cmds.Add("AL~F" & MakeIDadr(&H1000, i) & "W" & MakeCharacters2hex(CStr(dgv2(0, i - 1).Value)))
+        Next
+
+        ' The PINs in the form the read accepts; an unticked box clears the radio's.
+        If chkMasterPIN.Checked Then
+            cmds.Add("AL~PINMW" & Format(cmbMasterPIN.SelectedIndex, "0000") & CStr(cmbMasterPINlimit.SelectedIndex))
+        Else
+            cmds.Add("AL~PINMW")
+        End If
+        If chkSetmodePIN.Checked Then
+            cmds.Add("AL~PINSW" & Format(cmbSetmodePIN.SelectedIndex, "0000") & "0")
+        Else
+            cmds.Add("AL~PINSW")
+        End If
+        If chkScrSp.Visible = True Then
+            If chkScrSp.Checked Then
+                cmds.Add("AL~SCREXW" & Format(cmbScrSpType.SelectedIndex + 16, "00") & Format(cmbScrSpGrp.SelectedIndex + 1, "000") _
+                         & Format(cmbScrSpCode.SelectedIndex + 1, "00") & Format(cmbScrSpVisible.SelectedIndex, "00") _
+                         & Mid(MakeCharacters2hex(txtScrSpName.Text), 1, 16))
+            Else
+                cmds.Add("AL~SCREXW")
+            End If
+        End If
+
+        pbar.Value = 0
+        pbar.Maximum = cmds.Count
+        pbar.Visible = True
+        For Each stmp In cmds
+            If sio.SioSendData(stmp, 1000) <> "OK" Then
+                GoTo ErrorAction
+            End If
+            pbar.Value += 1
+        Next
+        GoTo BlockExit
+
+ErrorAction:
+        MsgBox("ERROR")
+
+BlockExit:
+        sio.SioClose()
+
+        pbar.Visible = False
+        SetControl(True)
+    End Sub
+
 End Class

@@ -1,4 +1,4 @@
-''' <summary>Reading from the radio and its Bluetooth pairings in part 001, with the stand-in.</summary>
+''' <summary>Reading from and writing to the radio, and its Bluetooth pairings in part 001, with the stand-in.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class RadioJobs
 
@@ -59,6 +59,58 @@ Public Class RadioJobs
         Assert.That(cmb(16).SelectedIndex, [Is].Not.EqualTo(5))
         Assert.That(PortOpen(), [Is].False)
         Assert.That({f.btRead.Enabled, f.TabControl1.Enabled, f.cmbCom.Enabled}, [Is].All.True)
+    End Sub
+
+    <Test>
+    Public Sub WrittenFormComesBackOnRead()
+        f.rdoModelM60.Checked = True
+        cmb(16).SelectedIndex = 4
+        f.dgv(0, 4).Value = "ABC"
+        f.dgv(1, 4).Value = "2W"
+        f.dgv2(0, 11).Value = "ｶｲｷﾞ"
+        f.txtSMS3.Text = "了解"
+        f.txtOpen2.Text = "HELLO"
+        f.chkMasterPIN.Checked = True
+        f.cmbMasterPIN.SelectedIndex = 4321
+        f.cmbMasterPINlimit.SelectedIndex = 2
+        f.chkSetmodePIN.Checked = True
+        f.cmbSetmodePIN.SelectedIndex = 77
+        Assert.That(Answer(Sub() f.WriteALLDataToolStripMenuItem.PerformClick()), [Is].Empty)
+        Assert.That(PortOpen(), [Is].False)
+        Assert.That({f.btRead.Enabled, f.TabControl1.Enabled, Not f.pbar.Visible}, [Is].All.True)
+
+        cmb(16).SelectedIndex = 0
+        f.dgv(0, 4).Value = ""
+        f.dgv(1, 4).Value = "5W"
+        f.dgv2(0, 11).Value = ""
+        f.txtSMS3.Text = ""
+        f.txtOpen2.Text = ""
+        f.chkMasterPIN.Checked = False
+        f.cmbMasterPIN.SelectedIndex = 0
+        f.cmbMasterPINlimit.SelectedIndex = 0
+        f.chkSetmodePIN.Checked = False
+        f.cmbSetmodePIN.SelectedIndex = 0
+        Assert.That(Answer(Sub() f.btRead.PerformClick()), [Is].Empty)
+
+        Assert.That(cmb(16).SelectedIndex, [Is].EqualTo(4))
+        Assert.That({f.dgv(0, 4).Value, f.dgv(1, 4).Value}, [Is].EqualTo({"ABC", "2W"}))
+        Assert.That(f.dgv2(0, 11).Value, [Is].EqualTo("ｶｲｷﾞ"))
+        Assert.That(f.txtSMS3.Text.TrimEnd(ChrW(0)), [Is].EqualTo("了解"))
+        Assert.That(f.txtOpen2.Text, [Is].EqualTo("HELLO"))
+        Assert.That({f.chkMasterPIN.Checked, f.chkSetmodePIN.Checked}, [Is].All.True)
+        Assert.That({f.cmbMasterPIN.SelectedIndex, f.cmbMasterPINlimit.SelectedIndex, f.cmbSetmodePIN.SelectedIndex}, [Is].EqualTo({4321, 2, 77}))
+    End Sub
+
+    <Test>
+    Public Sub WriteForAnotherModelShowsErrorAndLeavesTheRadio()
+        Radio.Prime(M60Settings(), 35)
+        Dim before As String = Radio.Peek(0) & Radio.Peek(&H2000)
+        f.dgv(0, 0).Value = "XYZ"
+        cmb(16).SelectedIndex = 2
+        Assert.That(Answer(Sub() f.WriteALLDataToolStripMenuItem.PerformClick()), [Is].EqualTo({"ERROR"}))
+        Assert.That(Radio.Peek(0) & Radio.Peek(&H2000), [Is].EqualTo(before))
+        Assert.That(PortOpen(), [Is].False)
+        Assert.That({f.btRead.Enabled, f.TabControl1.Enabled}, [Is].All.True)
     End Sub
 
     <Test>
