@@ -81,7 +81,7 @@ Public Class RX113_CPU
         If SKIP_FONT Then first += FONT_SIZE
         If Not INCLUDE_OS Then last = OS_START
         bar.Value = 0
-        bar.Maximum = Math.Max(1, (last - first) \ BLOCK * If(verify, 2, 1))
+        bar.Maximum = Math.Max(1, ((last - first) \ BLOCK) * If(verify, 2, 1))
         bar.Visible = True
 
         Show(txt, "Erase")

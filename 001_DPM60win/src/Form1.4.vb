@@ -9,7 +9,7 @@ Partial Public Class Form1
         Dim porta As String
         Dim i As Integer
 
-        txtDistributor.Text = ""
+        txtDistributor.Text = DISTRIBUTER_NAME
 
         ' Held True until setup is done and cleared just before the model radios are re-toggled,
         ' so model-change handling runs once against fully built controls.

@@ -11,7 +11,7 @@ Partial Public Class Form1
         Dim i, j, k, l, m, n, o As Integer
 
         'Model選択ラジオボタンを初期化する
-        txtDistributor.Text = ""
+        txtDistributor.Text = DISTRIBUTER_NAME
         ' Stays True until the setting controls and PIN combos exist; it is cleared just before
         ' the model radios are toggled again below.
         blSkipChangedModel = True

@@ -32,6 +32,8 @@ Public Class FileJobs
         Assert.That(lbl(15).Text, [Is].EqualTo("ダイヤル動作"))
         f.rdoModelS70.Checked = True
         Assert.That(lbl(15).Text, [Is].EqualTo("▼／▲キー動作"))
+        f.rdoModelM61.Checked = True
+        Assert.That(f.TabControl1.TabPages.Contains(f.TabBluetooth), [Is].True)
     End Sub
 
     <Test>

@@ -1,4 +1,4 @@
-''' <summary>Reading from and writing to the radio, and its Bluetooth pairings in part 002, with the stand-in.</summary>
+''' <summary>Reading from and writing to the radio, and its Bluetooth pairings, with the stand-in (both parts).</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class RadioJobs
 
@@ -115,8 +115,6 @@ Public Class RadioJobs
 
     <Test>
     Public Sub PairingsAreListedConnectedAndDeleted()
-        f.rdoModelM61.Checked = True
-        Assert.That(f.TabControl1.TabPages.Contains(f.TabBluetooth), [Is].True)
         f.rdoModelS71.Checked = True
         f.TabControl1.SelectedTab = f.TabBluetooth
 
