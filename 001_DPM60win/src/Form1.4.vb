@@ -495,9 +495,9 @@ Partial Public Class Form1
                 If i < arSettingsLabel.Length - 1 - 2 Then
                     ' Eight per row, 130 px apart: i = 13 gives (i - 5) = 8, so column 0, row 1, y
                     ' = 15 + SETMODE_CONTROL_LAYOUT_PARAM.
-                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 5) Mod 8), 15 + (i - 5) \ 8 * SETMODE_CONTROL_LAYOUT_PARAM)
+                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 5) Mod 8), 15 + ((i - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
                 Else
-                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 8) Mod 8), 35 + (i - 8) \ 8 * SETMODE_CONTROL_LAYOUT_PARAM)
+                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 8) Mod 8), 35 + ((i - 8) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
                 End If
                 .TabStop = False
                 .Checked = True
@@ -510,7 +510,7 @@ Partial Public Class Form1
                     .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
                     .Size = New Size(120, 20)
                     .Text = ""
-                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 5) Mod 8), 35 + (i - 5) \ 8 * SETMODE_CONTROL_LAYOUT_PARAM)
+                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 5) Mod 8), 35 + ((i - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
                     .TabStop = False
                     .DropDownStyle = ComboBoxStyle.DropDownList
                 End With
@@ -520,7 +520,7 @@ Partial Public Class Form1
                     .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
                     .Text = arSettingsLabel(i)
                     .Size = New Size(120, 20)
-                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 5) Mod 8), 15 + (i - 5) \ 8 * SETMODE_CONTROL_LAYOUT_PARAM + 5)
+                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 5) Mod 8), 15 + ((i - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM + 5)
                     .TabStop = False
                 End With
 

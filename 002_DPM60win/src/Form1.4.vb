@@ -504,11 +504,11 @@ Partial Public Class Form1
                 If conv < arSettingsLabel.Length - 1 - 2 Then
                     ' Eight per row, 130 pixels apart; for example, conv 13 gives (13 - 5) = 8, so
                     ' column 0 of row 1 at x 20, y 15 + SETMODE_CONTROL_LAYOUT_PARAM.
-                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 5) Mod 8), 15 + ((conv - 5) \ 8 * SETMODE_CONTROL_LAYOUT_PARAM))    'DPM60
+                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 5) Mod 8), 15 + (((conv - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM))    'DPM60
                 Else
                     ' The last three checkboxes are placed by conv - 8 at top 35; conv 13 would
                     ' give column 5 at y 35.
-                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 8) Mod 8), 35 + ((conv - 8) \ 8 * SETMODE_CONTROL_LAYOUT_PARAM))
+                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 8) Mod 8), 35 + (((conv - 8) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM))
                 End If
                 .TabStop = False
                 .Checked = True
@@ -520,7 +520,7 @@ Partial Public Class Form1
                     .Font = New Font("ＭＳ ゴシック", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
                     .Size = New Size(120, 20)
                     .Text = ""
-                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 5) Mod 8), 35 + ((conv - 5) \ 8 * SETMODE_CONTROL_LAYOUT_PARAM))
+                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 5) Mod 8), 35 + (((conv - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM))
                     .TabStop = False
                     .DropDownStyle = ComboBoxStyle.DropDownList
                 End With
@@ -529,7 +529,7 @@ Partial Public Class Form1
                     .Font = New Font("ＭＳ ゴシック", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
                     .Text = arSettingsLabel(conv)
                     .Size = New Size(120, 20)
-                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 5) Mod 8), 15 + ((conv - 5) \ 8 * SETMODE_CONTROL_LAYOUT_PARAM) + 5)    'DPM60
+                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 5) Mod 8), 15 + (((conv - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM) + 5)    'DPM60
                     .TabStop = False
                 End With
             End If

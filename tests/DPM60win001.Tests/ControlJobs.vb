@@ -23,6 +23,8 @@ Public Class ControlJobs
     <Test>
     Public Sub ModelSwitchKeepsSettingsAndChangesLayout()
         f.TabControl1.SelectedTab = f.TabSettings
+        ' eight settings a row: the ninth starts the next row
+        Assert.That(cmb(13).Top - cmb(5).Top, [Is].EqualTo(cmb(21).Top - cmb(13).Top).And.GreaterThan(0))
         cmb(16).SelectedIndex = 5
         Assert.That({cmb(14).Visible, cmb(47).Visible, lbl(15).Text}, [Is].EqualTo({True, False, "▼／▲キー動作"}))
         f.rdoModelM60.Checked = True

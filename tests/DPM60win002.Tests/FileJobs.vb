@@ -27,6 +27,9 @@ Public Class FileJobs
     Public Sub ModelSwitchChangesTheLayoutAndBack()
         f = NewForm()
         Dim lbl() As Label = Field(Of Label())(f, "lblSettings")
+        Dim cmb() As ComboBox = Field(Of ComboBox())(f, "cmbSettings")
+        ' eight settings a row: the ninth starts the next row
+        Assert.That(cmb(13).Top - cmb(5).Top, [Is].EqualTo(cmb(21).Top - cmb(13).Top).And.GreaterThan(0))
         Assert.That(lbl(15).Text, [Is].EqualTo("▼／▲キー動作"))
         f.rdoModelM60.Checked = True
         Assert.That(lbl(15).Text, [Is].EqualTo("ダイヤル動作"))
