@@ -638,7 +638,9 @@ Partial Public Class Form1
         ShowSetting(26, rdoModelS71.Checked, False)
         ShowSetting(76, rdoModelS71.Checked, False)
 
-        'モデル別の選択肢
+        'モデル別の選択肢: a list keeps its choice where it still has it, so a setting the model
+        ' lacks comes back unchanged on the next model that has it
+        Dim kept() As Integer = cmbSettings.Select(Function(c) c.SelectedIndex).ToArray()
         InitSetmodeCombobox()
         If rdoModelM60.Checked = True OrElse rdoModelBU60D.Checked = True Then
             'M60/BU60D - AGCスレッショルド / 受信ゲイン / 警報音量 / タイマー / 短縮キー / 検出方向
@@ -658,6 +660,9 @@ Partial Public Class Form1
             ' エンドピピ is for the 70 models only.
             cmbSettings(57).Items.Remove("エンドピピ")
         End If
+        For i = 0 To kept.Length - 1
+            If kept(i) < cmbSettings(i).Items.Count Then cmbSettings(i).SelectedIndex = kept(i)
+        Next
 
         ExpandSettings()
         ExpandDisReset()

@@ -26,6 +26,8 @@ Public Class ControlJobs
         ' eight settings a row: the ninth starts the next row
         Assert.That(cmb(13).Top - cmb(5).Top, [Is].EqualTo(cmb(21).Top - cmb(13).Top).And.GreaterThan(0))
         cmb(16).SelectedIndex = 5
+        Dim settings = Function() CStr(f.GetType().GetMethod("MakeSettings", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing))
+        Dim atStart As String = settings()
         Assert.That({cmb(14).Visible, cmb(47).Visible, lbl(15).Text}, [Is].EqualTo({True, False, "▼／▲キー動作"}))
         f.rdoModelM60.Checked = True
         Assert.That({cmb(14).Visible, cmb(47).Visible, lbl(15).Text}, [Is].EqualTo({False, True, "ダイヤル動作"}))
@@ -34,6 +36,11 @@ Public Class ControlJobs
         f.rdoModelS70.Checked = True
         Assert.That({cmb(14).Visible, cmb(47).Visible, lbl(15).Text}, [Is].EqualTo({True, False, "▼／▲キー動作"}))
         Assert.That(cmb(16).SelectedIndex, [Is].EqualTo(5))
+        ' a round trip through another model keeps every setting
+        Assert.That(settings(), [Is].EqualTo(atStart))
+        f.rdoModelS71.Checked = True
+        f.rdoModelS70.Checked = True
+        Assert.That(settings(), [Is].EqualTo(atStart))
     End Sub
 
     <Test>
