@@ -4,7 +4,8 @@
 # Opens a serial link (a socat pty pair; the program's end is $RADIO_PORT, by default
 # /dev/ttyUSB9, so that it shows in the port list), builds modemlines.so and the stand-in
 # RadioStandIn, starts the stand-in on the other end, runs COMMAND with the shim preloaded and
-# RADIO_PORT exported, and stops what it started when COMMAND ends.
+# RADIO_PORT exported, and stops what it started when COMMAND ends. COMMAND gets FONTCONFIG_FILE
+# pointing at fonts.conf, which stands in for the Windows fonts that the forms name.
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
 model=DR-DPM60 serial=0001 version=0100 pairs=()
@@ -19,6 +20,7 @@ while [ $# -gt 0 ]; do
   esac
 done
 export RADIO_PORT=${RADIO_PORT:-/dev/ttyUSB9}
+export FONTCONFIG_FILE="$here/fonts.conf"
 work=$(mktemp -d)
 gcc -shared -fPIC -o "$work/modemlines.so" "$here/modemlines.c" -ldl
 dotnet build "$here/RadioStandIn" -nologo -v q >/dev/null
