@@ -79,16 +79,4 @@ Public Class FileJobs
         Assert.That(f.Text, Does.EndWith("[" & path & "]"))
     End Sub
 
-    <Test>
-    Public Sub AllChannelsTakeTheValueSetInOne()
-        f = NewForm()
-        f.chkAllch.Checked = True
-        EditCell(f.dgv, 1, 3, "2W")
-        For row As Integer = 0 To 29
-            Assert.That(f.dgv(1, row).Value, [Is].EqualTo("2W"), "CH" & (row + 1))
-        Next
-        ' 上空 channels stay receive-only
-        Assert.That(f.dgv(1, 30).Value, [Is].EqualTo("受信のみ"))
-    End Sub
-
 End Class

@@ -41,14 +41,15 @@ Public Module Ui
     End Function
 
     ''' <summary>
-    ''' Picks value in a grid cell and commits it. Mono's grid raises no CellParsing on commit, so
-    ''' it is raised here as .NET's grid raises it.
+    ''' Picks value in a grid's combo cell as a user's edit reaches the grid, and commits it as the
+    ''' program's own DropDownClosed handler does.
     ''' </summary>
     Public Sub EditCell(ByVal grid As DataGridView, ByVal col As Integer, ByVal row As Integer, ByVal value As String)
         grid.CurrentCell = grid(col, row)
-        grid.GetType().GetMethod("OnCellParsing", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid,
-            {New DataGridViewCellParsingEventArgs(row, col, value, GetType(String), grid(col, row).InheritedStyle)})
-        grid(col, row).Value = value
+        grid.BeginEdit(True)
+        CType(grid.EditingControl, ComboBox).SelectedItem = value
+        grid.NotifyCurrentCellDirty(True)
+        grid.EndEdit()
     End Sub
 
     Private Function Descendants(ByVal c As Control) As List(Of Control)
