@@ -51,6 +51,27 @@ Partial Public Class Form1
         Return rtn
     End Function
 
+    ''' <summary>
+    ''' Sends the checked model's login and returns the reply. With no model selected nothing is
+    ''' sent and the reply is "", so the read or write ends with ERROR.
+    ''' </summary>
+    Private Function SendLogin() As String
+        Dim retStr As String = ""
+
+        If (rdoModelS70.Checked = True) Then
+            retStr = sio.SioSendData("AL~DJ-DPS70", 100)
+        ElseIf (rdoModelBU70D.Checked = True) Then
+            retStr = sio.SioSendData("AL~DJ-BU70D", 100)
+        ElseIf (rdoModelM60.Checked = True) Then
+            retStr = sio.SioSendData("AL~DR-DPM60", 100)
+        ElseIf (rdoModelBU60D.Checked = True) Then
+            retStr = sio.SioSendData("AL~DR-BU60D", 100)
+        ElseIf (rdoModelS71.Checked = True) Then
+            retStr = sio.SioSendData("AL~DJ-DPS71", 100)
+        End If
+        Return retStr
+    End Function
+
     Private Sub btRead_Click(sender As System.Object, e As System.EventArgs) Handles btRead.Click
         Dim retStr As String
         Dim i As Integer
@@ -62,20 +83,7 @@ Partial Public Class Form1
         sio.BAUD_RATE = 115200
 
         'モデル名,Login
-        If (rdoModelS70.Checked = True) Then
-            retStr = sio.SioSendData("AL~DJ-DPS70", 100)
-        ElseIf (rdoModelBU70D.Checked = True) Then
-            retStr = sio.SioSendData("AL~DJ-BU70D", 100)
-        ElseIf (rdoModelM60.Checked = True) Then
-            retStr = sio.SioSendData("AL~DR-DPM60", 100)
-        ElseIf (rdoModelBU60D.Checked = True) Then
-            retStr = sio.SioSendData("AL~DR-BU60D", 100)
-        ElseIf (rdoModelS71.Checked = True) Then
-            retStr = sio.SioSendData("AL~DJ-DPS71", 100)
-        Else
-            ' With no model selected, nothing is sent and the read ends with ERROR.
-            GoTo EXIT_WITH_ERROR
-        End If
+        retStr = SendLogin()
 
         If String.IsNullOrEmpty(retStr) Then GoTo EXIT_WITH_ERROR
         ' "Locked" gets its own message and skips the generic ERROR box. Any reply other than "OK"
@@ -526,19 +534,7 @@ EXIT_NO_MSG:
         sio.BAUD_RATE = 115200
 
         'モデル名,Login
-        If (rdoModelS70.Checked = True) Then
-            retStr = sio.SioSendData("AL~DJ-DPS70", 100)
-        ElseIf (rdoModelBU70D.Checked = True) Then
-            retStr = sio.SioSendData("AL~DJ-BU70D", 100)
-        ElseIf (rdoModelM60.Checked = True) Then
-            retStr = sio.SioSendData("AL~DR-DPM60", 100)
-        ElseIf (rdoModelBU60D.Checked = True) Then
-            retStr = sio.SioSendData("AL~DR-BU60D", 100)
-        ElseIf (rdoModelS71.Checked = True) Then
-            retStr = sio.SioSendData("AL~DJ-DPS71", 100)
-        Else
-            GoTo EXIT_WITH_ERROR
-        End If
+        retStr = SendLogin()
 
         If String.IsNullOrEmpty(retStr) Then GoTo EXIT_WITH_ERROR
         If (retStr = "Locked") Then

@@ -39,23 +39,11 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Reads the selected model in a fixed order. Every exit reaches BlockExit, which closes the
-    ''' port, hides the bar and re-enables the controls that SetControl(False) turned off. A missing
-    ''' or wrong-length reply goes to ErrorAction, so Mid never slices a short block.
+    ''' Sends the checked model's login and returns the reply. With no model selected nothing is
+    ''' sent and the reply is "", so the read or write ends with the ERROR box.
     ''' </summary>
-    Private Sub btRead_Click(sender As Object, e As System.EventArgs) Handles btRead.Click
-        Dim i As Integer
-        Dim stmp As String
-        Dim tItem As Integer
-        Dim tmp As Integer
-        Dim iGrp As Integer
-        Dim iCode As Integer
-        Dim iVisible As Integer
-
-        SetControl(False)
-
-        ' Set before the first send so the model query uses this rate.
-        sio.BAUD_RATE = 115200
+    Private Function SendLogin() As String
+        Dim stmp As String = ""
 
         If (rdoModelS70.Checked = True) Then
             stmp = sio.SioSendData("AL~DJ-DPS70", 100)
@@ -80,10 +68,30 @@ Partial Public Class Form1
 
         ElseIf (rdoModelS71.Checked = True) Then
             stmp = sio.SioSendData("AL~DJ-DPS71", 100)
-
-        Else
-            GoTo ErrorAction
         End If
+        Return stmp
+    End Function
+
+    ''' <summary>
+    ''' Reads the selected model in a fixed order. Every exit reaches BlockExit, which closes the
+    ''' port, hides the bar and re-enables the controls that SetControl(False) turned off. A missing
+    ''' or wrong-length reply goes to ErrorAction, so Mid never slices a short block.
+    ''' </summary>
+    Private Sub btRead_Click(sender As Object, e As System.EventArgs) Handles btRead.Click
+        Dim i As Integer
+        Dim stmp As String
+        Dim tItem As Integer
+        Dim tmp As Integer
+        Dim iGrp As Integer
+        Dim iCode As Integer
+        Dim iVisible As Integer
+
+        SetControl(False)
+
+        ' Set before the first send so the model query uses this rate.
+        sio.BAUD_RATE = 115200
+
+        stmp = SendLogin()
 
         ' "Locked" ends the read without the ERROR box. Any reply other than "OK" counts as a
         ' wrong model.
@@ -535,25 +543,7 @@ BlockExit:
 
         sio.BAUD_RATE = 115200
 
-        If (rdoModelS70.Checked = True) Then
-            stmp = sio.SioSendData("AL~DJ-DPS70", 100)
-        ElseIf (rdoModelBU70D.Checked = True) Then
-            stmp = sio.SioSendData("AL~DJ-BU70D", 100)
-        ElseIf (rdoModelBU71D.Checked = True) Then
-            stmp = sio.SioSendData("AL~DJ-BU71D", 100)
-        ElseIf (rdoModelM60.Checked = True) Then
-            stmp = sio.SioSendData("AL~DR-DPM60", 100)
-        ElseIf (rdoModelM61.Checked = True) Then
-            stmp = sio.SioSendData("AL~DR-DPM61", 100)
-        ElseIf (rdoModelBU60D.Checked = True) Then
-            stmp = sio.SioSendData("AL~DR-BU60D", 100)
-        ElseIf (rdoModelBU61D.Checked = True) Then
-            stmp = sio.SioSendData("AL~DR-BU61D", 100)
-        ElseIf (rdoModelS71.Checked = True) Then
-            stmp = sio.SioSendData("AL~DJ-DPS71", 100)
-        Else
-            GoTo ErrorAction
-        End If
+        stmp = SendLogin()
 
         If String.IsNullOrEmpty(stmp) = True Then
             GoTo ErrorAction
