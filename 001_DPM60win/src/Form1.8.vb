@@ -344,107 +344,111 @@ Partial Public Class Form1
         End If
         mDir = saveingfile
 
-        'ファイルを書き込む
-        If (rdoModelS70.Checked) Then
-            ' WriteAllText creates or empties the file with the START line. Every later line is
-            ' appended, so this must stay first.
-            System.IO.File.WriteAllText(mDir, "START:S70" & vbCrLf, enc)
-        ElseIf (rdoModelS71.Checked) Then
-            System.IO.File.WriteAllText(mDir, "START:S71" & vbCrLf, enc)
-        ElseIf (rdoModelBU70D.Checked) Then
-            System.IO.File.WriteAllText(mDir, "START:BU70D" & vbCrLf, enc)
-        ElseIf (rdoModelBU60D.Checked) Then
-            System.IO.File.WriteAllText(mDir, "START:BU60D" & vbCrLf, enc)
-        Else
-            System.IO.File.WriteAllText(mDir, "START:M60" & vbCrLf, enc)
-        End If
-
-
-        System.IO.File.AppendAllText(mDir, "SETTINGS:" & Me.MakeSettings() & vbCrLf, enc)
-        ' Written back exactly as last loaded; no control rebuilds it.
-        System.IO.File.AppendAllText(mDir, "SETTINGS22:" & strSys22 & vbCrLf, enc)
-        System.IO.File.AppendAllText(mDir, "DIS_RESET:" & Me.MakeSettingsDisReset() & vbCrLf, enc)
-        System.IO.File.AppendAllText(mDir, "DIS_ENTSET:" & Me.MakeSettingsDisEntSet() & vbCrLf, enc)
-        System.IO.File.AppendAllText(mDir, "HIDE_SETMODE:" & Me.MakeHideSetmode() & vbCrLf, enc)
-
-        For id = 0 To 3
-            strOpen(id) = Me.MakeCharacters2hex(txtOpen(id).Text)
-            System.IO.File.AppendAllText(mDir, "OPENING" & id & ":" & strOpen(id) & vbCrLf, enc)
-        Next
-
-        For id = 0 To 3
-            System.IO.File.AppendAllText(mDir, "SMS" & id & ":" & Me.MakeSMS(id) & vbCrLf, enc)
-        Next
-
-        If (rdoModelBU70D.Checked Or rdoModelBU60D.Checked) Then
-            For ch = 1 To 65
-                ' The two-digit number matches the CH pattern checked on opening.
-                System.IO.File.AppendAllText(mDir, "CH" & Format(ch, "00") & ":" & MakeCh(ch) & vbCrLf, enc)
-            Next
-        Else
-            For ch = 1 To 35
-                System.IO.File.AppendAllText(mDir, "CH" & Format(ch, "00") & ":" & MakeCh(ch) & vbCrLf, enc)
-            Next
-        End If
-
-        ' Always 210 IDs, numbered 001 to 210 to match the three-digit ID pattern read on opening.
-        For id = 1 To 210
-            strID(id) = Me.MakeCharacters2hex(dgv2.Item(0, id - 1).Value)
-            System.IO.File.AppendAllText(mDir, "ID" & Format(id, "000") & ":" & strID(id) & vbCrLf, enc)
-        Next
-
-        ' saveingfile is reused here as scratch; the path is already held in mDir.
-        If (chkMasterPIN.Checked) Then
-            saveingfile = "1"
-        Else
-            saveingfile = "0"
-        End If
-        ' Same layout as read under PINM. The limit index is written without padding, so it must
-        ' stay a single digit to be read back.
-        System.IO.File.AppendAllText(mDir, "PINM:" & saveingfile & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, enc)
-
-        If (chkSetmodePIN.Checked) Then
-            saveingfile = "1"
-        Else
-            saveingfile = "0"
-        End If
-        System.IO.File.AppendAllText(mDir, "PINS:" & saveingfile & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, enc)
-
-        If (chkScrSp.Visible AndAlso chkScrSp.Enabled) Then
-            If (chkScrSp.Checked AndAlso grpScrSp.Visible) Then
-                ' Layout: type index plus 16 in two digits, group plus 1 in three, code plus 1 in
-                ' two, visibility in two, then the first 16 characters of the hex name. Type 0,
-                ' group 0, code 4 and visible 1 give "16001" "05" "01" followed by the name.
-                saveingfile = Format(cmbScrSpType.SelectedIndex + 16, "00") & Format(cmbScrSpGrp.SelectedIndex + 1, "000") & Format(cmbScrSpCode.SelectedIndex + 1, "00") & Format(cmbScrSpVisible.SelectedIndex, "00") & Mid(Me.MakeCharacters2hex(txtScrSpName.Text), 1, 16)
+        Try
+            'ファイルを書き込む
+            If (rdoModelS70.Checked) Then
+                ' WriteAllText creates or empties the file with the START line. Every later line is
+                ' appended, so this must stay first.
+                System.IO.File.WriteAllText(mDir, "START:S70" & vbCrLf, enc)
+            ElseIf (rdoModelS71.Checked) Then
+                System.IO.File.WriteAllText(mDir, "START:S71" & vbCrLf, enc)
+            ElseIf (rdoModelBU70D.Checked) Then
+                System.IO.File.WriteAllText(mDir, "START:BU70D" & vbCrLf, enc)
+            ElseIf (rdoModelBU60D.Checked) Then
+                System.IO.File.WriteAllText(mDir, "START:BU60D" & vbCrLf, enc)
             Else
-                ' This seven-character value fails the pattern checked on opening, so a reloaded
-                ' file shows the special code unchecked.
-                saveingfile = "0000000"
+                System.IO.File.WriteAllText(mDir, "START:M60" & vbCrLf, enc)
             End If
-            System.IO.File.AppendAllText(mDir, "SCRSP:" & saveingfile & vbCrLf, enc)
-        End If
 
-        ' Optional tags are written only while their control is visible. On opening, a missing tag
-        ' leaves the control's current text.
-        If (txtCSM.Visible) Then
-            System.IO.File.AppendAllText(mDir, "CSM:" & txtCSM.Text & vbCrLf, enc)
-        End If
-        If (txtSER.Visible) Then
-            System.IO.File.AppendAllText(mDir, "SER:" & txtSER.Text & vbCrLf, enc)
-        End If
-        If (txtVer.Visible) Then
-            System.IO.File.AppendAllText(mDir, "VER:" & txtVer.Text & vbCrLf, enc)
-        End If
-        If (txtReceiptNo.Visible) Then
-            System.IO.File.AppendAllText(mDir, "RECEIPT_NO:" & txtReceiptNo.Text & vbCrLf, enc)
-        End If
-        If (txtDistributor2.Visible) Then
-            System.IO.File.AppendAllText(mDir, "DISTRIBUTOR2:" & txtDistributor2.Text & vbCrLf, enc)
-        End If
-        System.IO.File.AppendAllText(mDir, "END:" & vbCrLf, enc)
 
-        TITLE_FILE_NAME = " [" & mDir & "]"
-        SetTitleBar()
+            System.IO.File.AppendAllText(mDir, "SETTINGS:" & Me.MakeSettings() & vbCrLf, enc)
+            ' Written back exactly as last loaded; no control rebuilds it.
+            System.IO.File.AppendAllText(mDir, "SETTINGS22:" & strSys22 & vbCrLf, enc)
+            System.IO.File.AppendAllText(mDir, "DIS_RESET:" & Me.MakeSettingsDisReset() & vbCrLf, enc)
+            System.IO.File.AppendAllText(mDir, "DIS_ENTSET:" & Me.MakeSettingsDisEntSet() & vbCrLf, enc)
+            System.IO.File.AppendAllText(mDir, "HIDE_SETMODE:" & Me.MakeHideSetmode() & vbCrLf, enc)
+
+            For id = 0 To 3
+                strOpen(id) = Me.MakeCharacters2hex(txtOpen(id).Text)
+                System.IO.File.AppendAllText(mDir, "OPENING" & id & ":" & strOpen(id) & vbCrLf, enc)
+            Next
+
+            For id = 0 To 3
+                System.IO.File.AppendAllText(mDir, "SMS" & id & ":" & Me.MakeSMS(id) & vbCrLf, enc)
+            Next
+
+            If (rdoModelBU70D.Checked Or rdoModelBU60D.Checked) Then
+                For ch = 1 To 65
+                    ' The two-digit number matches the CH pattern checked on opening.
+                    System.IO.File.AppendAllText(mDir, "CH" & Format(ch, "00") & ":" & MakeCh(ch) & vbCrLf, enc)
+                Next
+            Else
+                For ch = 1 To 35
+                    System.IO.File.AppendAllText(mDir, "CH" & Format(ch, "00") & ":" & MakeCh(ch) & vbCrLf, enc)
+                Next
+            End If
+
+            ' Always 210 IDs, numbered 001 to 210 to match the three-digit ID pattern read on opening.
+            For id = 1 To 210
+                strID(id) = Me.MakeCharacters2hex(dgv2.Item(0, id - 1).Value)
+                System.IO.File.AppendAllText(mDir, "ID" & Format(id, "000") & ":" & strID(id) & vbCrLf, enc)
+            Next
+
+            ' saveingfile is reused here as scratch; the path is already held in mDir.
+            If (chkMasterPIN.Checked) Then
+                saveingfile = "1"
+            Else
+                saveingfile = "0"
+            End If
+            ' Same layout as read under PINM. The limit index is written without padding, so it must
+            ' stay a single digit to be read back.
+            System.IO.File.AppendAllText(mDir, "PINM:" & saveingfile & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, enc)
+
+            If (chkSetmodePIN.Checked) Then
+                saveingfile = "1"
+            Else
+                saveingfile = "0"
+            End If
+            System.IO.File.AppendAllText(mDir, "PINS:" & saveingfile & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, enc)
+
+            If (chkScrSp.Visible AndAlso chkScrSp.Enabled) Then
+                If (chkScrSp.Checked AndAlso grpScrSp.Visible) Then
+                    ' Layout: type index plus 16 in two digits, group plus 1 in three, code plus 1 in
+                    ' two, visibility in two, then the first 16 characters of the hex name. Type 0,
+                    ' group 0, code 4 and visible 1 give "16001" "05" "01" followed by the name.
+                    saveingfile = Format(cmbScrSpType.SelectedIndex + 16, "00") & Format(cmbScrSpGrp.SelectedIndex + 1, "000") & Format(cmbScrSpCode.SelectedIndex + 1, "00") & Format(cmbScrSpVisible.SelectedIndex, "00") & Mid(Me.MakeCharacters2hex(txtScrSpName.Text), 1, 16)
+                Else
+                    ' This seven-character value fails the pattern checked on opening, so a reloaded
+                    ' file shows the special code unchecked.
+                    saveingfile = "0000000"
+                End If
+                System.IO.File.AppendAllText(mDir, "SCRSP:" & saveingfile & vbCrLf, enc)
+            End If
+
+            ' Optional tags are written only while their control is visible. On opening, a missing tag
+            ' leaves the control's current text.
+            If (txtCSM.Visible) Then
+                System.IO.File.AppendAllText(mDir, "CSM:" & txtCSM.Text & vbCrLf, enc)
+            End If
+            If (txtSER.Visible) Then
+                System.IO.File.AppendAllText(mDir, "SER:" & txtSER.Text & vbCrLf, enc)
+            End If
+            If (txtVer.Visible) Then
+                System.IO.File.AppendAllText(mDir, "VER:" & txtVer.Text & vbCrLf, enc)
+            End If
+            If (txtReceiptNo.Visible) Then
+                System.IO.File.AppendAllText(mDir, "RECEIPT_NO:" & txtReceiptNo.Text & vbCrLf, enc)
+            End If
+            If (txtDistributor2.Visible) Then
+                System.IO.File.AppendAllText(mDir, "DISTRIBUTOR2:" & txtDistributor2.Text & vbCrLf, enc)
+            End If
+            System.IO.File.AppendAllText(mDir, "END:" & vbCrLf, enc)
+
+            TITLE_FILE_NAME = " [" & mDir & "]"
+            SetTitleBar()
+        Catch ex As Exception
+            MessageBox.Show(Err.Description, "ERROR")
+        End Try
     End Sub
 
 

@@ -225,139 +225,143 @@ Partial Public Class Form1
             sWork = file_name
         End If
 
-        If rdoModelS70.Checked Then
-            ' WriteAllText creates or truncates the file, so the START line must stay first and
-            ' every later line is appended after it.
-            File.WriteAllText(sWork, "START:S70" & vbCrLf, enc)
-        ElseIf rdoModelS71.Checked Then
-            File.WriteAllText(sWork, "START:S71" & vbCrLf, enc)
-        ElseIf rdoModelBU70D.Checked Then
-            File.WriteAllText(sWork, "START:BU70D" & vbCrLf, enc)
-        ElseIf rdoModelBU71D.Checked Then
-            File.WriteAllText(sWork, "START:BU71D" & vbCrLf, enc)
-        ElseIf rdoModelM60.Checked Then
-            File.WriteAllText(sWork, "START:M60" & vbCrLf, enc)
-        ElseIf rdoModelM61.Checked Then
-            File.WriteAllText(sWork, "START:M61" & vbCrLf, enc)
-        ElseIf rdoModelBU60D.Checked Then
-            File.WriteAllText(sWork, "START:BU60D" & vbCrLf, enc)
-        ElseIf rdoModelBU61D.Checked Then
-            File.WriteAllText(sWork, "START:BU61D" & vbCrLf, enc)
-        End If
-
-        'Settinngの書き込み
-        File.AppendAllText(sWork, "SETTINGS:" & MakeSettings() & vbCrLf, enc)
-
-        ' SETTINGS22 is written back exactly as it was loaded, not rebuilt from the controls.
-        File.AppendAllText(sWork, "SETTINGS22:" & strSys22 & vbCrLf, enc)
-
-        'Display reset time
-        File.AppendAllText(sWork, "DIS_RESET:" & MakeSettingsDisReset() & vbCrLf, enc)
-        'Display entry/settings time
-        File.AppendAllText(sWork, "DIS_ENTSET:" & MakeSettingsDisEntSet() & vbCrLf, enc)
-        'HIDE_SETMODE
-        File.AppendAllText(sWork, "HIDE_SETMODE:" & MakeHideSetmode() & vbCrLf, enc)
-        'Opening Message
-        For iCH = 0 To 3 Step 1
-            ' The hex form is rebuilt from the text box before it is written, so strOpen follows
-            ' the screen.
-            strOpen(iCH) = MakeCharacters2hex(txtOpen(iCH).Text)
-            File.AppendAllText(sWork, "OPENING" & iCH & ":" & strOpen(iCH) & vbCrLf, enc)
-        Next
-
-        For i = 0 To 3 Step 1
-            File.AppendAllText(sWork, "SMS" & i & ":" & MakeSMS(i) & vbCrLf, enc)
-        Next
-
-
-        'Ch
-        If rdoModelBU70D.Checked OrElse rdoModelBU60D.Checked OrElse rdoModelBU71D.Checked OrElse rdoModelBU61D.Checked Then
-            ' Channels are written from 01, so CH00 is never saved even though loading accepts it.
-            For iCH = 1 To 65 Step 1
-                'Ch
-                File.AppendAllText(sWork, "CH" & Format(iCH, "00") & ":" & MakeCh(iCH) & vbCrLf, enc)
-            Next
-        Else
-            For iCH = 1 To 35 Step 1
-                'Ch
-                File.AppendAllText(sWork, "CH" & Format(iCH, "00") & ":" & MakeCh(iCH) & vbCrLf, enc)
-            Next
-        End If
-
-        ' All 210 IDs are always written, each one taken from grid row i - 1.
-        For i = 1 To 210 Step 1
-            strID(i) = MakeCharacters2hex(dgv2(0, i - 1).Value)
-            File.AppendAllText(sWork, "ID" & Format(i, "000") & ":" & strID(i) & vbCrLf, enc)
-        Next
-
-        If chkMasterPIN.Checked Then
-            ' file_name is reused here to hold the one-character enable flag.
-            file_name = "1"
-        Else
-            file_name = "0"
-        End If
-        ' This builds the same layout that is read back on load: flag, then the index as four
-        ' digits, then the limit index.
-        File.AppendAllText(sWork, "PINM:" & file_name & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, enc)
-
-        If chkSetmodePIN.Checked Then
-            file_name = "1"
-        Else
-            file_name = "0"
-        End If
-        File.AppendAllText(sWork, "PINS:" & file_name & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, enc)
-
-
-        ' SCRSP is only written while the checkbox is visible and enabled, and on load it is only
-        ' read while the checkbox is visible.
-        If chkScrSp.Visible = True AndAlso chkScrSp.Enabled = True Then
-            If chkScrSp.Checked AndAlso grpScrSp.Visible = True Then
-                data = New String(4) {}
-
-                '種別
-                data(0) = Format(cmbScrSpType.SelectedIndex + 16, "00")
-                'グループ
-                data(1) = Format(cmbScrSpGrp.SelectedIndex + 1, "000")
-                'コード
-                data(2) = Format(cmbScrSpCode.SelectedIndex + 1, "00")
-                '表示
-                data(3) = Format(cmbScrSpVisible.SelectedIndex, "00")
-                '名称
-                data(4) = Mid(MakeCharacters2hex(txtScrSpName.Text), 1, 16)
-                file_name = String.Concat(data)
-            Else
-                ' This value does not match the pattern on load, so reading it back leaves the
-                ' scrambler unchecked.
-                file_name = "0000000"
+        Try
+            If rdoModelS70.Checked Then
+                ' WriteAllText creates or truncates the file, so the START line must stay first and
+                ' every later line is appended after it.
+                File.WriteAllText(sWork, "START:S70" & vbCrLf, enc)
+            ElseIf rdoModelS71.Checked Then
+                File.WriteAllText(sWork, "START:S71" & vbCrLf, enc)
+            ElseIf rdoModelBU70D.Checked Then
+                File.WriteAllText(sWork, "START:BU70D" & vbCrLf, enc)
+            ElseIf rdoModelBU71D.Checked Then
+                File.WriteAllText(sWork, "START:BU71D" & vbCrLf, enc)
+            ElseIf rdoModelM60.Checked Then
+                File.WriteAllText(sWork, "START:M60" & vbCrLf, enc)
+            ElseIf rdoModelM61.Checked Then
+                File.WriteAllText(sWork, "START:M61" & vbCrLf, enc)
+            ElseIf rdoModelBU60D.Checked Then
+                File.WriteAllText(sWork, "START:BU60D" & vbCrLf, enc)
+            ElseIf rdoModelBU61D.Checked Then
+                File.WriteAllText(sWork, "START:BU61D" & vbCrLf, enc)
             End If
-            File.AppendAllText(sWork, "SCRSP:" & file_name & vbCrLf, enc)
-        End If
+
+            'Settinngの書き込み
+            File.AppendAllText(sWork, "SETTINGS:" & MakeSettings() & vbCrLf, enc)
+
+            ' SETTINGS22 is written back exactly as it was loaded, not rebuilt from the controls.
+            File.AppendAllText(sWork, "SETTINGS22:" & strSys22 & vbCrLf, enc)
+
+            'Display reset time
+            File.AppendAllText(sWork, "DIS_RESET:" & MakeSettingsDisReset() & vbCrLf, enc)
+            'Display entry/settings time
+            File.AppendAllText(sWork, "DIS_ENTSET:" & MakeSettingsDisEntSet() & vbCrLf, enc)
+            'HIDE_SETMODE
+            File.AppendAllText(sWork, "HIDE_SETMODE:" & MakeHideSetmode() & vbCrLf, enc)
+            'Opening Message
+            For iCH = 0 To 3 Step 1
+                ' The hex form is rebuilt from the text box before it is written, so strOpen follows
+                ' the screen.
+                strOpen(iCH) = MakeCharacters2hex(txtOpen(iCH).Text)
+                File.AppendAllText(sWork, "OPENING" & iCH & ":" & strOpen(iCH) & vbCrLf, enc)
+            Next
+
+            For i = 0 To 3 Step 1
+                File.AppendAllText(sWork, "SMS" & i & ":" & MakeSMS(i) & vbCrLf, enc)
+            Next
 
 
-        ' Fields on hidden text boxes are left out of the file, so loading that file does not
-        ' change those boxes.
-        If txtCSM.Visible = True Then
-            File.AppendAllText(sWork, "CSM:" & txtCSM.Text & vbCrLf, enc)
-        End If
-        If txtSER.Visible = True Then
-            File.AppendAllText(sWork, "SER:" & txtSER.Text & vbCrLf, enc)
-        End If
-        If txtVer.Visible = True Then
-            File.AppendAllText(sWork, "VER:" & txtVer.Text & vbCrLf, enc)
-        End If
-        If txtReceiptNo.Visible = True Then
-            File.AppendAllText(sWork, "RECEIPT_NO:" & txtReceiptNo.Text & vbCrLf, enc)
-        End If
-        If txtDistributor2.Visible = True Then
-            File.AppendAllText(sWork, "DISTRIBUTOR2:" & txtDistributor2.Text & vbCrLf, enc)
-        End If
+            'Ch
+            If rdoModelBU70D.Checked OrElse rdoModelBU60D.Checked OrElse rdoModelBU71D.Checked OrElse rdoModelBU61D.Checked Then
+                ' Channels are written from 01, so CH00 is never saved even though loading accepts it.
+                For iCH = 1 To 65 Step 1
+                    'Ch
+                    File.AppendAllText(sWork, "CH" & Format(iCH, "00") & ":" & MakeCh(iCH) & vbCrLf, enc)
+                Next
+            Else
+                For iCH = 1 To 35 Step 1
+                    'Ch
+                    File.AppendAllText(sWork, "CH" & Format(iCH, "00") & ":" & MakeCh(iCH) & vbCrLf, enc)
+                Next
+            End If
+
+            ' All 210 IDs are always written, each one taken from grid row i - 1.
+            For i = 1 To 210 Step 1
+                strID(i) = MakeCharacters2hex(dgv2(0, i - 1).Value)
+                File.AppendAllText(sWork, "ID" & Format(i, "000") & ":" & strID(i) & vbCrLf, enc)
+            Next
+
+            If chkMasterPIN.Checked Then
+                ' file_name is reused here to hold the one-character enable flag.
+                file_name = "1"
+            Else
+                file_name = "0"
+            End If
+            ' This builds the same layout that is read back on load: flag, then the index as four
+            ' digits, then the limit index.
+            File.AppendAllText(sWork, "PINM:" & file_name & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, enc)
+
+            If chkSetmodePIN.Checked Then
+                file_name = "1"
+            Else
+                file_name = "0"
+            End If
+            File.AppendAllText(sWork, "PINS:" & file_name & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, enc)
 
 
-        ' The END line closes the file after all other entries.
-        File.AppendAllText(sWork, "END:" & vbCrLf, enc)
+            ' SCRSP is only written while the checkbox is visible and enabled, and on load it is only
+            ' read while the checkbox is visible.
+            If chkScrSp.Visible = True AndAlso chkScrSp.Enabled = True Then
+                If chkScrSp.Checked AndAlso grpScrSp.Visible = True Then
+                    data = New String(4) {}
 
-        TITLE_FILE_NAME = " [" & sWork & "]"
-        SetTitleBar()
+                    '種別
+                    data(0) = Format(cmbScrSpType.SelectedIndex + 16, "00")
+                    'グループ
+                    data(1) = Format(cmbScrSpGrp.SelectedIndex + 1, "000")
+                    'コード
+                    data(2) = Format(cmbScrSpCode.SelectedIndex + 1, "00")
+                    '表示
+                    data(3) = Format(cmbScrSpVisible.SelectedIndex, "00")
+                    '名称
+                    data(4) = Mid(MakeCharacters2hex(txtScrSpName.Text), 1, 16)
+                    file_name = String.Concat(data)
+                Else
+                    ' This value does not match the pattern on load, so reading it back leaves the
+                    ' scrambler unchecked.
+                    file_name = "0000000"
+                End If
+                File.AppendAllText(sWork, "SCRSP:" & file_name & vbCrLf, enc)
+            End If
+
+
+            ' Fields on hidden text boxes are left out of the file, so loading that file does not
+            ' change those boxes.
+            If txtCSM.Visible = True Then
+                File.AppendAllText(sWork, "CSM:" & txtCSM.Text & vbCrLf, enc)
+            End If
+            If txtSER.Visible = True Then
+                File.AppendAllText(sWork, "SER:" & txtSER.Text & vbCrLf, enc)
+            End If
+            If txtVer.Visible = True Then
+                File.AppendAllText(sWork, "VER:" & txtVer.Text & vbCrLf, enc)
+            End If
+            If txtReceiptNo.Visible = True Then
+                File.AppendAllText(sWork, "RECEIPT_NO:" & txtReceiptNo.Text & vbCrLf, enc)
+            End If
+            If txtDistributor2.Visible = True Then
+                File.AppendAllText(sWork, "DISTRIBUTOR2:" & txtDistributor2.Text & vbCrLf, enc)
+            End If
+
+
+            ' The END line closes the file after all other entries.
+            File.AppendAllText(sWork, "END:" & vbCrLf, enc)
+
+            TITLE_FILE_NAME = " [" & sWork & "]"
+            SetTitleBar()
+        Catch ex As Exception
+            MessageBox.Show(Err.Description, "ERROR")
+        End Try
 
     End Sub
 
