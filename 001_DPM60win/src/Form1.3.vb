@@ -9,9 +9,8 @@ Partial Public Class Form1
     ''' port is rewritten on each focus loss and follows the latest selection.
     ''' </summary>
     Private Sub Form1_Deactivate(sender As Object, e As EventArgs) Handles Me.Deactivate
-        ' With no port selected, SelectedItem is Nothing and the saved setting becomes Nothing, so
-        ' it no longer keeps the previous port.
-        My.Settings.comm = CType(cmbCom.SelectedItem, String)
+        ' With no port selected, the saved setting keeps the previous port.
+        If cmbCom.SelectedItem IsNot Nothing Then My.Settings.comm = CType(cmbCom.SelectedItem, String)
     End Sub
 
 End Class

@@ -441,7 +441,7 @@ Partial Public Class Form1
             retStr = sio.SioSendData("AL~PINS", 1000)
             If String.IsNullOrEmpty(retStr) Then
                 '2016/3/3追加
-                chkMasterPIN.Checked = False
+                chkSetmodePIN.Checked = False
             Else
                 pbar.Value = pbar.Value + 2
                 pbar.Value -= 1

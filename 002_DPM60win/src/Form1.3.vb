@@ -6,9 +6,8 @@ Partial Public Class Form1
 ''' away, not only on exit.
 ''' </summary>
 Private Sub Form1_Deactivate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Deactivate
-    ' If no port is selected, SelectedItem is Nothing and the stored value is overwritten with no
-    ' port.
-    My.Settings.comm = CStr(cmbCom.SelectedItem)
+    ' If no port is selected, the stored port is kept.
+    If cmbCom.SelectedItem IsNot Nothing Then My.Settings.comm = CStr(cmbCom.SelectedItem)
 End Sub
 
 ''' <summary>0243拡張対象機ならTrueをかえす</summary>
