@@ -269,12 +269,12 @@ Partial Public Class Form1
 
         ' The eight reply characters must match the eight image bytes from &HFFF00. If they
         ' differ, the image is still accepted when those eight bytes are all &HFF. Only a
-        ' non-empty reply is checked.
+        ' non-empty reply is checked; a shorter one differs where it ends.
         strRx = sio.SioSendData("AL" & "~" & "WHO", 200)
         If strRx <> "" Then
             Dim i As Integer
             For i = 0 To 7
-                If cpu(&HFFF00 + i) <> Asc(Mid(strRx, (i + 1), 1)) Then
+                If i >= strRx.Length OrElse cpu(&HFFF00 + i) <> Asc(Mid(strRx, (i + 1), 1)) Then
                     Exit For
                 End If
             Next
@@ -322,6 +322,7 @@ DONE:
     Private Sub btReadPIN_Click(sender As Object, e As EventArgs) Handles btReadPIN.Click
         sio.BAUD_RATE = BR_NML
         strRx = sio.SioSendData("AL" & "~" & "PINM", 1000)
+        sio.SioClose()
         ' Only a 5-digit reply is shown.
         If Not String.IsNullOrEmpty(strRx) AndAlso strRx.Length = 5 Then
             MsgBox(strRx)
@@ -394,12 +395,12 @@ DONE:
         Dim cnt As Integer
         Dim num As Integer
 
-        ' Only an empty reply uses up a retry. That allows up to 10 tries, with a 100 ms timeout
-        ' each and 200 ms between them.
+        ' Only an empty reply, or one that is neither NG nor one character, uses up a retry. That
+        ' allows up to 10 tries, with a 100 ms timeout each and 200 ms between them.
         While retry <> 0
             strRx = sio.SioSendData("AL" & "~" & "BTPI?", 100)
 
-            If String.IsNullOrEmpty(strRx) = True Then
+            If String.IsNullOrEmpty(strRx) = True OrElse (strRx <> "NG" AndAlso strRx.Length > 1) Then
                 retry -= 1
                 If retry <> 0 Then
                     Threading.Thread.Sleep(200)

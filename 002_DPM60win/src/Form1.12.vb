@@ -279,6 +279,7 @@ Partial Public Class Form1
 
         sio.BAUD_RATE = 115200
         strDat = sio.SioSendData("AL~PINM", 1000)
+        sio.SioClose()
         ' Only a 5-character reply is shown; anything else returns without a message.
         If (Not String.IsNullOrEmpty(strDat)) AndAlso (strDat.Length = 5) Then
             '5桁ならOK
@@ -367,8 +368,9 @@ NEXT1:
             'Rxがあればコードチェック
             For i = 0 To 7
                 ' The 8 bytes at &HFFF00 of the loaded image must equal the first 8 characters of
-                ' the WHO reply. The For loop leaves i at 8 only when no byte differed.
-                If cpu(&HFFF00 + i) <> Asc(Mid(strRx, i + 1, 1)) Then
+                ' the WHO reply; a shorter reply differs where it ends. The For loop leaves i at 8
+                ' only when no byte differed.
+                If i >= strRx.Length OrElse cpu(&HFFF00 + i) <> Asc(Mid(strRx, i + 1, 1)) Then
                     Exit For
                 End If
             Next i
@@ -448,12 +450,12 @@ END1:
         Dim cnt As Integer
 
         cnt = 10
-        ' Only empty replies use up the 10 tries, 200 ms apart. NG, 0 and a one-character count
-        ' each end the loop.
+        ' Only empty replies, and replies that are neither NG nor one character, use up the 10
+        ' tries, 200 ms apart. NG, 0 and a one-character count each end the loop.
         Do While cnt <> 0
 
             strRx = sio.SioSendData("AL~BTPI?", 100)
-            If (String.IsNullOrEmpty(strRx)) Then
+            If String.IsNullOrEmpty(strRx) OrElse (strRx <> "NG" AndAlso strRx.Length > 1) Then
                 'NGはペアリング情報が取得できなかった場合
                 cnt = cnt - 1
                 If cnt <> 0 Then

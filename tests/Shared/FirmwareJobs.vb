@@ -66,6 +66,13 @@ Public Class FirmwareJobs
     End Sub
 
     <Test>
+    Public Sub FirmwareAgainstAShortModelReplyIsRefused()
+        Dim path As String = Mot.WriteFile(Data(&HC0000, "55AA"), Data(&HFFF00, Hex("DPM60XYZ")))
+        Radio.WithOther("DPM60", {}, Sub() Assert.That(Flash(path), [Is].EqualTo({"MODEL NG"})))
+        Assert.That({f.btnFlash.Enabled, f.btRead.Enabled}, [Is].All.True)
+    End Sub
+
+    <Test>
     Public Sub FirmwareWithoutModelCodeIsWritten()
         Dim path As String = Mot.WriteFile(Data(&HD0000, "A1B2C3"))
         Assert.That(Flash(path), [Is].Empty)

@@ -58,6 +58,44 @@ Public Module Radio
         Return hex.PadRight(128, "0"c)
     End Function
 
+    ''' <summary>
+    ''' Runs action with the program's link on a second stand-in of the given model and pairings,
+    ''' on a socat link of its own, and stops both afterwards. The stand-in stops after 20 s at the
+    ''' latest, so a program that keeps asking gets no more replies.
+    ''' </summary>
+    Public Sub WithOther(ByVal model As String, ByVal pairs() As String, ByVal action As Action)
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim link As Process = Run("socat", String.Format("pty,raw,echo=0,link={0}/a pty,raw,echo=0,link={0}/b", dir))
+        Dim other As Process = Nothing
+        Dim late As Threading.Timer = Nothing
+        Try
+            For n As Integer = 1 To 50
+                If File.Exists(dir & "/b") Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            other = Run("mono", String.Join(" ", {"stubs/RadioStandIn/bin/Debug/net48/RadioStandIn.exe", dir & "/b", model, "0001", "0100"}.Concat(pairs)))
+            late = New Threading.Timer(Sub() other.Kill(), Nothing, 20000, Threading.Timeout.Infinite)
+            sio.SioClose()
+            sio.COMM = dir & "/a"
+            For n As Integer = 1 To 50
+                If sio.SioSendData("AL", 200) = "OK" Then Exit For
+            Next
+            sio.SioClose()
+            action()
+        Finally
+            sio.SioClose()
+            sio.COMM = Port
+            If late IsNot Nothing Then late.Dispose()
+            If other IsNot Nothing AndAlso Not other.HasExited Then other.Kill()
+            link.Kill()
+        End Try
+    End Sub
+
+    Private Function Run(ByVal file As String, ByVal args As String) As Process
+        Return Process.Start(New ProcessStartInfo(file, args) With {.UseShellExecute = False})
+    End Function
+
     ''' <summary>Whether the program's serial port is open.</summary>
     Public Function PortOpen() As Boolean
         Dim p As IO.Ports.SerialPort = CType(GetType(sio).GetField("port", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), IO.Ports.SerialPort)

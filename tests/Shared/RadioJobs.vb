@@ -140,4 +140,15 @@ Public Class RadioJobs
         Assert.That(PortOpen(), [Is].False)
     End Sub
 
+    <Test>
+    Public Sub PairingCountOverNineEndsTheRead()
+        f.rdoModelS71.Checked = True
+        f.TabControl1.SelectedTab = f.TabBluetooth
+        Dim pairs() As String = Enumerable.Range(0, 10).Select(Function(i) "0011223344C" & i & ":Device" & i).ToArray()
+        Dim took As Stopwatch = Stopwatch.StartNew()
+        Radio.WithOther("DJ-DPS71", pairs, Sub() Assert.That(Answer(Sub() f.btReadPairing.PerformClick()), [Is].EqualTo({"ペアリング情報を取得できませんでした"})))
+        ' ten tries, not until the radio stops answering
+        Assert.That(took.Elapsed.TotalSeconds, [Is].LessThan(15))
+    End Sub
+
 End Class
