@@ -58,7 +58,7 @@ Partial Public Class Form1
             cmbSettings(35).Items.Add(a)                            ' 警報の繰り返し
             cmbSettings(38).Items.Add(a)                            ' アラームのクリア方法
             cmbSettings(42).Items.Add(a)                            ' 省電力状態時の受信感度
-            cmbSettings(SETMODE_CONTROL_LAYOUT_PARAM).Items.Add(a)  ' コントロールレイアウト
+            cmbSettings(44).Items.Add(a)                            ' ｲﾔﾎﾝ断線検出
             cmbSettings(52).Items.Add(a)                            ' 内蔵ブザー
             cmbSettings(53).Items.Add(a)                            ' 緊急受信時設定
             cmbSettings(58).Items.Add(a)                            ' 送信優先バックライト

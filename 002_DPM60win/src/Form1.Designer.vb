@@ -389,7 +389,7 @@ Partial Class Form1
         Me.lblSeparate.AutoSize = True
         Me.lblSeparate.Location = New System.Drawing.Point(45, 380)
         Me.lblSeparate.Name = "lblSeparate"
-        Me.lblSeparate.Size = New System.Drawing.Size(SETMODE_CONTROL_LAYOUT_PARAM, 12)
+        Me.lblSeparate.Size = New System.Drawing.Size(44, 12)
         Me.lblSeparate.TabIndex = 36
         Me.lblSeparate.Text = "Label11"
         '
@@ -958,7 +958,7 @@ Partial Class Form1
         Me.rdoModelM61.AutoSize = True
         Me.rdoModelM61.Location = New System.Drawing.Point(6, 84)
         Me.rdoModelM61.Name = "rdoModelM61"
-        Me.rdoModelM61.Size = New System.Drawing.Size(SETMODE_CONTROL_LAYOUT_PARAM, 16)
+        Me.rdoModelM61.Size = New System.Drawing.Size(44, 16)
         Me.rdoModelM61.TabIndex = 6
         Me.rdoModelM61.Text = "M61"
         Me.rdoModelM61.UseVisualStyleBackColor = True
@@ -1008,7 +1008,7 @@ Partial Class Form1
         Me.rdoModelM60.AutoSize = True
         Me.rdoModelM60.Location = New System.Drawing.Point(6, 62)
         Me.rdoModelM60.Name = "rdoModelM60"
-        Me.rdoModelM60.Size = New System.Drawing.Size(SETMODE_CONTROL_LAYOUT_PARAM, 16)
+        Me.rdoModelM60.Size = New System.Drawing.Size(44, 16)
         Me.rdoModelM60.TabIndex = 1
         Me.rdoModelM60.Text = "M60"
         Me.rdoModelM60.UseVisualStyleBackColor = True

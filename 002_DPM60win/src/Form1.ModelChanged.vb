@@ -107,7 +107,7 @@ Partial Public Class Form1
         cmbSettings(25).Visible = flagShowSetting
         cmbSettings(27).Visible = flagShowSetting
         cmbSettings(41).Visible = flagShowSetting
-        cmbSettings(SETMODE_CONTROL_LAYOUT_PARAM).Visible = flagShowSetting
+        cmbSettings(44).Visible = flagShowSetting
         cmbSettings(58).Visible = flagShowSetting
         cmbSettings(67).Visible = flagShowSetting
         cmbSettings(69).Visible = flagShowSetting
@@ -124,7 +124,7 @@ Partial Public Class Form1
         chkSettings(25).Visible = flagShowChk
         chkSettings(27).Visible = flagShowChk
         chkSettings(41).Visible = flagShowChk
-        chkSettings(SETMODE_CONTROL_LAYOUT_PARAM).Visible = flagShowChk
+        chkSettings(44).Visible = flagShowChk
         chkSettings(58).Visible = flagShowChk
         chkSettings(67).Visible = flagShowChk
         chkSettings(69).Visible = flagShowChk
@@ -141,7 +141,7 @@ Partial Public Class Form1
         lblSettings(25).Visible = flagShowLabel
         lblSettings(27).Visible = flagShowLabel
         lblSettings(41).Visible = flagShowLabel
-        lblSettings(SETMODE_CONTROL_LAYOUT_PARAM).Visible = flagShowLabel
+        lblSettings(44).Visible = flagShowLabel
         lblSettings(58).Visible = flagShowLabel
         lblSettings(67).Visible = flagShowLabel
         lblSettings(69).Visible = flagShowLabel
@@ -511,9 +511,9 @@ Partial Public Class Form1
     ''' other index, including -1, enables them.
     ''' </summary>
     Private Sub cmb_Changed(sender As Object, e As EventArgs)
-        Dim combo__ As ComboBox = TryCast(sender, ComboBox)
+        Dim combo As ComboBox = TryCast(sender, ComboBox)
 
-        If combo__ IsNot Nothing Then
+        If combo IsNot Nothing Then
             If cmbSettings(0).SelectedIndex = 1 Then
                 cmbSettings(1).Enabled = False
                 cmbSettings(2).Enabled = False

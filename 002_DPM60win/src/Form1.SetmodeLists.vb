@@ -77,7 +77,7 @@ Partial Public Class Form1
 			cmbSettings(35).Items.Add(stx)
 			cmbSettings(38).Items.Add(stx)
 			cmbSettings(42).Items.Add(stx)
-			cmbSettings(SETMODE_CONTROL_LAYOUT_PARAM).Items.Add(stx)
+			cmbSettings(44).Items.Add(stx)
 			cmbSettings(52).Items.Add(stx)
 			cmbSettings(53).Items.Add(stx)
 			cmbSettings(58).Items.Add(stx)
