@@ -257,12 +257,12 @@ Partial Public Class Form1
         End If
 
         txtFlash.Text = "Uart check"
-        ' If the radio does not answer "OK" to "AL", the port is reopened at &H1C200 (115200
+        ' If the radio does not answer "OK" to "AL", the port is reopened at BR_NML (115200
         ' baud), with a 100 ms pause after closing, and probed again.
         If sio.SioSendData("AL", 200) <> "OK" Then
             sio.SioClose()
             System.Threading.Thread.Sleep(100)
-            sio.BAUD_RATE = &H1C200
+            sio.BAUD_RATE = BR_NML
             If sio.SioSendData("AL", 200) <> "OK" Then
             End If
         End If
@@ -298,7 +298,7 @@ Partial Public Class Form1
         ' probe ended on.
         sio.SioClose()
         System.Threading.Thread.Sleep(100)
-        sio.BAUD_RATE = &H1C200
+        sio.BAUD_RATE = BR_NML
 
         cpu.ROM_SIZE = &H180 '384KByte
         cpu.SKIP_FONT = True
@@ -312,7 +312,7 @@ ERR:
 ' This runs on every exit path. The port is left closed and set to 115200 baud for the next
 ' command.
 DONE:
-        sio.BAUD_RATE = &H1C200
+        sio.BAUD_RATE = BR_NML
         sio.SioClose()
 
         pbar.Visible = False

@@ -29,7 +29,7 @@ Partial Public Class Form1
     Private Function MakeChAdr(baseAdr As Long, ch As Integer) As String
         Dim rtn As String
 
-        rtn = Hex(Val(baseAdr + 32 * ch))
+        rtn = Hex(baseAdr + 32 * ch)
         While rtn.Length < 4
             rtn = "0" & rtn
         End While
@@ -43,7 +43,7 @@ Partial Public Class Form1
     Private Function MakeIDadr(baseAdr As Long, id As Integer) As String
         Dim rtn As String
 
-        rtn = Hex(Val(baseAdr + 16 * id))
+        rtn = Hex(baseAdr + 16 * id)
         While rtn.Length < 4
             rtn = "0" & rtn
         End While
@@ -80,7 +80,7 @@ Partial Public Class Form1
         '------------------------------開始----------------------------------------
         SetControl(False)
 
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
 
         'モデル名,Login
         retStr = SendLogin()
@@ -531,7 +531,7 @@ EXIT_NO_MSG:
 
         SetControl(False)
 
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
 
         'モデル名,Login
         retStr = SendLogin()

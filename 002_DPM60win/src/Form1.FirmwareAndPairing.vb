@@ -277,7 +277,7 @@ Partial Public Class Form1
     Private Sub btReadPIN_Click(sender As Object, e As EventArgs) Handles btReadPIN.Click
         Dim strDat As String
 
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
         strDat = sio.SioSendData("AL~PINM", 1000)
         sio.SioClose()
         ' Only a 5-character reply is shown; anything else returns without a message.
@@ -354,7 +354,7 @@ Partial Public Class Form1
             ' answers, execution continues at NEXT1.
             sio.SioClose()
             System.Threading.Thread.Sleep(100)
-            sio.BAUD_RATE = 115200
+            sio.BAUD_RATE = BR_NML
             If sio.SioSendData("AL", 200) = "OK" Then
                 GoTo NEXT1
             End If
@@ -400,7 +400,7 @@ NEXT1:
         System.Threading.Thread.Sleep(100)
 
         'ここで赤外線UARTに戻す
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
 
         'ROMライタ設定
         cpu.ROM_SIZE = 384
@@ -418,7 +418,7 @@ ERR1:
         MsgBox("ERROR")
 END1:
         '終了処理
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
         sio.SioClose()
 
         pbar.Visible = False

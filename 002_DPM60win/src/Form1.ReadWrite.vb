@@ -18,7 +18,7 @@ Partial Public Class Form1
     ''' &amp;H2000, ch 3 gives &amp;H2060, "2060". Results above &amp;HFFFF are not cut to 4 digits.
     ''' </summary>
     Private Function MakeChAdr(baseAdr As Long, ch As Integer) As String
-        Dim adr As String = Hex(Val(baseAdr + 32 * ch))
+        Dim adr As String = Hex(baseAdr + 32 * ch)
 
         While (adr.Length < 4)
             adr = "0" & adr
@@ -30,7 +30,7 @@ Partial Public Class Form1
     ''' Same as MakeChAdr with 16-byte ID records. Example: baseAdr 0, id 1 gives "0010".
     ''' </summary>
     Private Function MakeIDadr(baseAdr As Long, id As Integer) As String
-        Dim adr As String = Hex(Val(baseAdr + 16 * id))
+        Dim adr As String = Hex(baseAdr + 16 * id)
 
         While (adr.Length < 4)
             adr = "0" & adr
@@ -89,7 +89,7 @@ Partial Public Class Form1
         SetControl(False)
 
         ' Set before the first send so the model query uses this rate.
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
 
         stmp = SendLogin()
 
@@ -541,7 +541,7 @@ BlockExit:
 
         SetControl(False)
 
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
 
         stmp = SendLogin()
 
