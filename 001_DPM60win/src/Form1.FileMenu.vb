@@ -323,6 +323,7 @@ Partial Public Class Form1
         Dim ch As Integer
         Dim id As Integer
         Dim saveingfile As String
+        Dim value As String
         '文字コードの"Shift JIS"を取得
         Dim enc As System.Text.Encoding
         enc = System.Text.Encoding.GetEncoding("shift_jis")
@@ -394,35 +395,34 @@ Partial Public Class Form1
                 System.IO.File.AppendAllText(mDir, "ID" & Format(id, "000") & ":" & strID(id) & vbCrLf, enc)
             Next
 
-            ' saveingfile is reused here as scratch; the path is already held in mDir.
             If (chkMasterPIN.Checked) Then
-                saveingfile = "1"
+                value = "1"
             Else
-                saveingfile = "0"
+                value = "0"
             End If
             ' Same layout as read under PINM. The limit index is written without padding, so it must
             ' stay a single digit to be read back.
-            System.IO.File.AppendAllText(mDir, "PINM:" & saveingfile & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, enc)
+            System.IO.File.AppendAllText(mDir, "PINM:" & value & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, enc)
 
             If (chkSetmodePIN.Checked) Then
-                saveingfile = "1"
+                value = "1"
             Else
-                saveingfile = "0"
+                value = "0"
             End If
-            System.IO.File.AppendAllText(mDir, "PINS:" & saveingfile & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, enc)
+            System.IO.File.AppendAllText(mDir, "PINS:" & value & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, enc)
 
             If (chkScrSp.Visible AndAlso chkScrSp.Enabled) Then
                 If (chkScrSp.Checked AndAlso grpScrSp.Visible) Then
                     ' Layout: type index plus 16 in two digits, group plus 1 in three, code plus 1 in
                     ' two, visibility in two, then the first 16 characters of the hex name. Type 0,
                     ' group 0, code 4 and visible 1 give "16001" "05" "01" followed by the name.
-                    saveingfile = Format(cmbScrSpType.SelectedIndex + 16, "00") & Format(cmbScrSpGrp.SelectedIndex + 1, "000") & Format(cmbScrSpCode.SelectedIndex + 1, "00") & Format(cmbScrSpVisible.SelectedIndex, "00") & Mid(Me.MakeCharacters2hex(txtScrSpName.Text), 1, 16)
+                    value = Format(cmbScrSpType.SelectedIndex + 16, "00") & Format(cmbScrSpGrp.SelectedIndex + 1, "000") & Format(cmbScrSpCode.SelectedIndex + 1, "00") & Format(cmbScrSpVisible.SelectedIndex, "00") & Mid(Me.MakeCharacters2hex(txtScrSpName.Text), 1, 16)
                 Else
                     ' This seven-character value fails the pattern checked on opening, so a reloaded
                     ' file shows the special code unchecked.
-                    saveingfile = "0000000"
+                    value = "0000000"
                 End If
-                System.IO.File.AppendAllText(mDir, "SCRSP:" & saveingfile & vbCrLf, enc)
+                System.IO.File.AppendAllText(mDir, "SCRSP:" & value & vbCrLf, enc)
             End If
 
             ' Optional tags are written only while their control is visible. On opening, a missing tag

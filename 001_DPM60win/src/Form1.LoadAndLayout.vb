@@ -6,7 +6,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim porta As String
+        Dim port As String
         Dim i As Integer
 
         txtDistributor.Text = DISTRIBUTER_NAME
@@ -83,8 +83,8 @@ Partial Public Class Form1
         Me.Height = 515
 
         'get list of available com ports
-        For Each porta In My.Computer.Ports.SerialPortNames
-            cmbCom.Items.Add(porta)
+        For Each port In My.Computer.Ports.SerialPortNames
+            cmbCom.Items.Add(port)
         Next
         ' With no ports listed, nothing is selected.
         If cmbCom.Items.Count > 0 Then cmbCom.SelectedIndex = 0
@@ -190,8 +190,8 @@ Partial Public Class Form1
         skip.Items.AddRange(strSkip)
 
 
-        For Each porta In arChAssign
-            chAssign.Items.Add(porta)
+        For Each assign As String In arChAssign
+            chAssign.Items.Add(assign)
         Next
         ExpandSettings()
         ExpandDisReset()
@@ -703,11 +703,6 @@ Partial Public Class Form1
 
     Private Sub RefreshControls()
         Dim i, j As Integer
-        Dim cl As Color
-        Dim nCount As Integer
-        Dim nEnd As Integer
-
-        nCount = dgv.RowCount
 
         If rdoModelBU70D.Checked = True OrElse rdoModelBU60D.Checked = True Then
             ' Rows are rebuilt only when the count differs (65 for BU, 35 for the other models),

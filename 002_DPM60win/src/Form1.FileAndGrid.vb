@@ -4,7 +4,6 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 Imports System.Threading.Thread
 
-Imports DPM60_win.Form1.clsComm
 Imports System.Runtime.InteropServices
 
 Partial Public Class Form1
@@ -18,7 +17,6 @@ Partial Public Class Form1
         Dim i, iCH As Integer
         Dim strArray() As String
         Dim data() As String
-        Dim n As Integer
 
         ' 変数の初期化  
         enc = System.Text.Encoding.GetEncoding("shift_jis")
@@ -194,7 +192,8 @@ Partial Public Class Form1
         Dim enc As System.Text.Encoding
         Dim file_name As String
         Dim iCH As Integer
-        Dim i, n, scrsp As Integer
+        Dim value As String
+        Dim i As Integer
         Dim data() As String
 
         ' 変数の初期化  
@@ -292,21 +291,20 @@ Partial Public Class Form1
             Next
 
             If chkMasterPIN.Checked Then
-                ' file_name is reused here to hold the one-character enable flag.
-                file_name = "1"
+                value = "1"
             Else
-                file_name = "0"
+                value = "0"
             End If
             ' This builds the same layout that is read back on load: flag, then the index as four
             ' digits, then the limit index.
-            File.AppendAllText(sWork, "PINM:" & file_name & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, enc)
+            File.AppendAllText(sWork, "PINM:" & value & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, enc)
 
             If chkSetmodePIN.Checked Then
-                file_name = "1"
+                value = "1"
             Else
-                file_name = "0"
+                value = "0"
             End If
-            File.AppendAllText(sWork, "PINS:" & file_name & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, enc)
+            File.AppendAllText(sWork, "PINS:" & value & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, enc)
 
 
             ' SCRSP is only written while the checkbox is visible and enabled, and on load it is only
@@ -325,13 +323,13 @@ Partial Public Class Form1
                     data(3) = Format(cmbScrSpVisible.SelectedIndex, "00")
                     '名称
                     data(4) = Mid(MakeCharacters2hex(txtScrSpName.Text), 1, 16)
-                    file_name = String.Concat(data)
+                    value = String.Concat(data)
                 Else
                     ' This value does not match the pattern on load, so reading it back leaves the
                     ' scrambler unchecked.
-                    file_name = "0000000"
+                    value = "0000000"
                 End If
-                File.AppendAllText(sWork, "SCRSP:" & file_name & vbCrLf, enc)
+                File.AppendAllText(sWork, "SCRSP:" & value & vbCrLf, enc)
             End If
 
 

@@ -8,7 +8,7 @@ Partial Public Class Form1
     '起動時処理
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim port As String
-        Dim i, j, k, l, m, n, o As Integer
+        Dim i, j, k, l, m, n As Integer
 
         'Model選択ラジオボタンを初期化する
         txtDistributor.Text = DISTRIBUTER_NAME
@@ -176,7 +176,7 @@ Partial Public Class Form1
         strLisMin = strLisMinS70
         strMinAll = strMinAllS70
 
-        '設定パラメータ(cmbSettings)のコントロール配置と初期化  1
+        '設定パラメータ(cmbSettings)のコントロール配置と初期化
         PutControls()
         ' Must follow PutControls, which creates cmbSettings(0); only this first combo is wired to
         ' cmb_Changed.
@@ -239,9 +239,8 @@ Partial Public Class Form1
         'スキップ
         skip.Items.AddRange(strSkip)
         'チャンネルの割り当て設定
-        For Each port In arChAssign
-            ' Reuses the port variable as the string loop variable for arChAssign.
-            chAssign.Items.Add(port)
+        For Each assign As String In arChAssign
+            chAssign.Items.Add(assign)
         Next
 
         'デリミタを展開
@@ -331,9 +330,9 @@ Partial Public Class Form1
             cmbScrSpCode.Items.Add(Format(n, "00"))
         Next
         cmbScrSpVisible.Items.Clear()
-        Dim conv() As String = {"オフ", "オン"}
+        Dim visible_list() As String = {"オフ", "オン"}
         Dim str As String
-        For Each str In conv
+        For Each str In visible_list
             cmbScrSpVisible.Items.Add(str)
         Next
         cmbScrSpType.SelectedIndex = 0
@@ -438,14 +437,13 @@ Partial Public Class Form1
 
     '指定されたChをデフォルト値にする
     Private Sub InitChData(ByVal ch As Integer)
-        Dim conv As Integer = ch
         strCh(ch) = "A500030000000000000000000000000000000000000000000000000000000000"
         If rdoModelBU70D.Checked OrElse rdoModelBU60D.Checked OrElse rdoModelBU71D.Checked OrElse rdoModelBU61D.Checked Then
 
         Else
             ' Mid is 1-based, so characters 5 to 6 are the second hex byte; it is cleared only for
             ' non-BU models and channel indexes 31 and up.
-            If conv >= 31 Then Mid(strCh(ch), 5, 2) = "00"
+            If ch >= 31 Then Mid(strCh(ch), 5, 2) = "00"
         End If
 
         ' Runs after the string is final so the controls show the reset value.
@@ -453,89 +451,88 @@ Partial Public Class Form1
     End Sub
 
     '設定パラメータ(cmbSettings)のコントロール配置と初期化
-    ' 1
     Private Sub PutControls()
-        Dim conv As Integer
+        Dim i As Integer
         ' Indexes 0 to 4 go on TabCH, the rest on TabSettings; the three arrays need at least
         ' arSettingsLabel.Length slots.
-        For conv = 0 To 4
-            cmbSettings(conv) = New ComboBox
-            chkSettings(conv) = New CheckBox
-            lblSettings(conv) = New Label
-            With chkSettings(conv)
+        For i = 0 To 4
+            cmbSettings(i) = New ComboBox
+            chkSettings(i) = New CheckBox
+            lblSettings(i) = New Label
+            With chkSettings(i)
                 .Font = New Font("ＭＳ ゴシック", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-                .Text = arSettingsLabel(conv)
+                .Text = arSettingsLabel(i)
                 .Size = New Size(120, 20)
                 ' The five fit one row at x 20, 150, 280, 410 and 540; the checkbox is at y 330,
                 ' the label at 335 and the combo at 350.
-                .Location = New Point(20 + (.Size.Width + 10) * (conv Mod 8), 330 + (conv \ 8 * 50))
+                .Location = New Point(20 + (.Size.Width + 10) * (i Mod 8), 330 + (i \ 8 * 50))
                 .TabStop = False
                 .Checked = True
             End With
-            With lblSettings(conv)
+            With lblSettings(i)
                 .Font = New Font("ＭＳ ゴシック", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-                .Text = arSettingsLabel(conv)
+                .Text = arSettingsLabel(i)
                 .Size = New Size(120, 20)
-                .Location = New Point(20 + (.Size.Width + 10) * (conv Mod 8), 335 + (conv \ 8 * 50))
+                .Location = New Point(20 + (.Size.Width + 10) * (i Mod 8), 335 + (i \ 8 * 50))
                 .TabStop = False
             End With
-            With cmbSettings(conv)
+            With cmbSettings(i)
                 .Font = New Font("ＭＳ ゴシック", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
                 .Size = New Size(120, 20)
                 .Text = ""
-                .Location = New Point(20 + (.Size.Width + 10) * (conv Mod 8), 350 + (conv \ 8 * 50))
+                .Location = New Point(20 + (.Size.Width + 10) * (i Mod 8), 350 + (i \ 8 * 50))
                 .TabStop = False
                 .DropDownStyle = ComboBoxStyle.DropDownList
             End With
-            TabCH.Controls.Add(cmbSettings(conv))
-            TabCH.Controls.Add(chkSettings(conv))
-            TabCH.Controls.Add(lblSettings(conv))
+            TabCH.Controls.Add(cmbSettings(i))
+            TabCH.Controls.Add(chkSettings(i))
+            TabCH.Controls.Add(lblSettings(i))
         Next
 
         'DPM60
-        For conv = 5 To arSettingsLabel.Length - 1
-            cmbSettings(conv) = New ComboBox
-            chkSettings(conv) = New CheckBox
-            lblSettings(conv) = New Label
-            With chkSettings(conv)
+        For i = 5 To arSettingsLabel.Length - 1
+            cmbSettings(i) = New ComboBox
+            chkSettings(i) = New CheckBox
+            lblSettings(i) = New Label
+            With chkSettings(i)
                 .Font = New Font("ＭＳ ゴシック", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-                .Text = arSettingsLabel(conv)
+                .Text = arSettingsLabel(i)
                 .Size = New Size(120, 20)
-                If conv < arSettingsLabel.Length - 1 - 2 Then
-                    ' Eight per row, 130 pixels apart; for example, conv 13 gives (13 - 5) = 8, so
+                If i < arSettingsLabel.Length - 1 - 2 Then
+                    ' Eight per row, 130 pixels apart; for example, i 13 gives (13 - 5) = 8, so
                     ' column 0 of row 1 at x 20, y 15 + SETMODE_CONTROL_LAYOUT_PARAM.
-                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 5) Mod 8), 15 + (((conv - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM))    'DPM60
+                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 5) Mod 8), 15 + (((i - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM))    'DPM60
                 Else
-                    ' The last three checkboxes are placed by conv - 8 at top 35; conv 13 would
+                    ' The last three checkboxes are placed by i - 8 at top 35; i 13 would
                     ' give column 5 at y 35.
-                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 8) Mod 8), 35 + (((conv - 8) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM))
+                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 8) Mod 8), 35 + (((i - 8) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM))
                 End If
                 .TabStop = False
                 .Checked = True
             End With
             ' Only entries before the last five get a positioned combo and label; the last five
             ' show just a checkbox, though every slot still receives a control.
-            If conv < arSettingsLabel.Length - 1 - 5 Then
-                With cmbSettings(conv)
+            If i < arSettingsLabel.Length - 1 - 5 Then
+                With cmbSettings(i)
                     .Font = New Font("ＭＳ ゴシック", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
                     .Size = New Size(120, 20)
                     .Text = ""
-                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 5) Mod 8), 35 + (((conv - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM))
+                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 5) Mod 8), 35 + (((i - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM))
                     .TabStop = False
                     .DropDownStyle = ComboBoxStyle.DropDownList
                 End With
 
-                With lblSettings(conv)
+                With lblSettings(i)
                     .Font = New Font("ＭＳ ゴシック", 9, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-                    .Text = arSettingsLabel(conv)
+                    .Text = arSettingsLabel(i)
                     .Size = New Size(120, 20)
-                    .Location = New Point(20 + (.Size.Width + 10) * ((conv - 5) Mod 8), 15 + (((conv - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM) + 5)    'DPM60
+                    .Location = New Point(20 + (.Size.Width + 10) * ((i - 5) Mod 8), 15 + (((i - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM) + 5)    'DPM60
                     .TabStop = False
                 End With
             End If
-            TabSettings.Controls.Add(cmbSettings(conv))
-            TabSettings.Controls.Add(lblSettings(conv))
-            TabSettings.Controls.Add(chkSettings(conv))
+            TabSettings.Controls.Add(cmbSettings(i))
+            TabSettings.Controls.Add(lblSettings(i))
+            TabSettings.Controls.Add(chkSettings(i))
         Next
     End Sub
 End Class

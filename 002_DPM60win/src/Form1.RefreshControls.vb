@@ -12,7 +12,6 @@ Partial Public Class Form1
     Private Sub RefreshControls()
 
         Dim i As Integer
-        Dim intRowCount As Integer = dgv.RowCount
 
         If rdoModelBU70D.Checked OrElse rdoModelBU60D.Checked OrElse rdoModelBU71D.Checked OrElse rdoModelBU61D.Checked Then
 
