@@ -1,6 +1,6 @@
 ''' <summary>Start and the settings file of part 001.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
-Public Class FileJobs
+Public Class FileTests
 
     Private f As DPM60_win.Form1
 

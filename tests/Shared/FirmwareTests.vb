@@ -5,7 +5,7 @@ Imports System.Reflection
 ''' as the distributor edition shows them (both parts, with the stand-in).
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
-Public Class FirmwareJobs
+Public Class FirmwareTests
 
     Private f As DPM60_win.Form1
 

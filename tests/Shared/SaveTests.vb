@@ -1,6 +1,6 @@
 ''' <summary>Saving the settings file where it cannot be written (both parts).</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
-Public Class SaveJobs
+Public Class SaveTests
 
     <Test>
     Public Sub SaveWhereNoFileCanBeMadeShowsError()

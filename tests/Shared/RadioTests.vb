@@ -1,6 +1,6 @@
 ''' <summary>Reading from and writing to the radio, and its Bluetooth pairings, with the stand-in (both parts).</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
-Public Class RadioJobs
+Public Class RadioTests
 
     Private f As DPM60_win.Form1
     Private cmb() As ComboBox

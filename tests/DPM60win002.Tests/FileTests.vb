@@ -2,7 +2,7 @@ Imports System.IO.Ports
 
 ''' <summary>Start, model choice, the channel table and the settings file of part 002.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
-Public Class FileJobs
+Public Class FileTests
 
     Private f As DPM60_win.Form1
 

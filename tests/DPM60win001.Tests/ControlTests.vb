@@ -1,6 +1,6 @@
 ''' <summary>The model buttons and the other controls of part 001.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
-Public Class ControlJobs
+Public Class ControlTests
 
     Private f As DPM60_win.Form1
     Private cmb() As ComboBox

@@ -1,6 +1,6 @@
 ''' <summary>The serial link and the firmware image in WLAN104LS_WinLibs.</summary>
 <TestFixture>
-Public Class LibraryJobs
+Public Class LibraryTests
 
     <Test>
     Public Sub MotFileBytesLandAtTheirAddresses()

@@ -1,6 +1,6 @@
 ''' <summary>The channel table: 全てのチャンネルのデータを一括変更する (both parts).</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
-Public Class GridJobs
+Public Class GridTests
 
     <Test>
     Public Sub AllChannelsTakeTheValueSetInOne()
