@@ -620,7 +620,7 @@ Partial Public Class Form1
         'S70/S71/BU70Dのみ
         shown = rdoModelS70.Checked OrElse rdoModelS71.Checked OrElse rdoModelBU70D.Checked
         withChk = rdoModelBU70D.Checked
-        For Each i In New Integer() {14, 21, 24, 25, 27, 41, SETMODE_CONTROL_LAYOUT_PARAM, 58, 64, 66, 92, 45, 71, 72, 73, 74, 75}
+        For Each i In New Integer() {14, 21, 24, 25, 27, 41, 44, 58, 64, 66, 92, 45, 71, 72, 73, 74, 75}
             ShowSetting(i, shown, withChk)
         Next
         'BU以外
